@@ -560,8 +560,8 @@ Partial Friend Class frmStructure
 				Temp = Temp * 1.075F
 				yTopStandardStr = yBoxBottom(MaxIndex) - Temp * 0.8
 				yBottomStandardStr = yBoxBottom(MaxIndex) + Temp * 0.2
-				Gr1.FillRectangle(Brushes.White, xLeftStandardStr, yTopStandardStr, NoteWidth * 1.05, Temp)
-				Gr1.DrawRectangle(Pen1, xLeftStandardStr, yTopStandardStr, NoteWidth * 1.05, Temp)
+				Gr1.FillRectangle(Brushes.White, xLeftStandardStr, yTopStandardStr, NoteWidth * 1.05F, Temp)
+				Gr1.DrawRectangle(Pen1, xLeftStandardStr, yTopStandardStr, NoteWidth * 1.05F, Temp)
 				Gr1.DrawString(S, LabelFont, Brushes.Brown, xLeftStr + xWidthStr * 0.5 - NoteWidth * 0.5, yTopStandardStr)
 				
 			End With
