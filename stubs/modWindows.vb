@@ -89,7 +89,7 @@ Partial Module modWindows
 
     Private ReadOnly Atoms As New Dictionary(Of String, Short)(StringComparer.OrdinalIgnoreCase)
 
-    ''' <summary>Records the name (e.g. the stop signal "StopFEDFAA") for this process and returns
+    ''' <summary>Records the name (e.g. the program's stop signal) for this process and returns
     ''' its nonzero atom; GlobalFindAtom gives it back, 0 if never added.</summary>
     Public Function GlobalAddAtom(ByVal lpString As String) As Short
         SyncLock Atoms
