@@ -100,6 +100,8 @@ Module modDesignFlex
 
         ' Outcome: 1 converged, 2 minimum thickness reached; 0 (Exit Do) cannot converge.
         Do
+            ' An interrupt (or an abort in the first P-209 pass) ends the run here.
+            If DesigningStr = False Or gUserInterrupted Then Exit Sub
             NStrIterations = NstrIteration
             NstrIteration = NstrIteration + 1
             If NstrIteration > 50 Then Exit Do
@@ -213,10 +215,9 @@ Module modDesignFlex
         Loop
 
         If Outcome = 0 Then
-            S = "The design procedure cannot converge. In this" & NL
-            S = S & "case, the subgrade CDF does not decrease" & NL
-            S = S & "as the thickness of the chosen layer" & NL
-            S = S & "increases." & NL2
+            S = "The design procedure cannot converge. The" & NL
+            S = S & "subgrade CDF does not come to 1 as the" & NL
+            S = S & "thickness of the chosen layer changes." & NL2
             S = S & "Please check the structure."
             FlexAbort(S, "Cannot Converge")
             Exit Sub
