@@ -90,18 +90,11 @@ Partial Module modWindows
     Private ReadOnly Atoms As New Dictionary(Of String, Short)(StringComparer.OrdinalIgnoreCase)
 
     ''' <summary>Records the name (e.g. the program's stop signal) for this process and returns
-    ''' its nonzero atom; GlobalFindAtom gives it back, 0 if never added.</summary>
+    ''' its nonzero atom.</summary>
     Public Function GlobalAddAtom(ByVal lpString As String) As Short
         SyncLock Atoms
             If Not Atoms.ContainsKey(lpString) Then Atoms(lpString) = CShort(Atoms.Count + 1)
             Return Atoms(lpString)
-        End SyncLock
-    End Function
-
-    Public Function GlobalFindAtom(ByVal lpString As String) As Short
-        SyncLock Atoms
-            Dim a As Short
-            Return If(Atoms.TryGetValue(lpString, a), a, 0S)
         End SyncLock
     End Function
 
