@@ -5,7 +5,9 @@ cd "$(dirname "$0")"
 dotnet build DORRERO.slnx -nologo -v q
 cd tests/DORRERO.Tests/bin/Debug/net48
 set +e
-MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe DORRERO.Tests.dll -parallel none -noshadow -xml results.xml
+# A window manager makes the windows raise Activated, as on a desktop.
+MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" bash -c \
+  '(openbox >/dev/null 2>&1 &) ; sleep 1; mono xunit.console.exe DORRERO.Tests.dll -parallel none -noshadow -xml results.xml'
 rc=$?
 set -e
 python3 - <<'PY' || true
