@@ -216,11 +216,11 @@ Module modRigidAnalysis
 
     ''' <summary>
     ''' Fills CDF.CtoP(row, k), the coverages per pass at lateral position k = 1..41, (k - 1) * 10 in
-    ''' from the centre of the gear path, for rows 1..NAC and the second-gear rows of WFBF/WFBN
-    ''' airplanes (the same rows as LEDFAA_to_LEAF_Rigid). The path wanders normally with standard
-    ''' deviation 30.435 in; each tire covers a strip 2 r Sqrt(0.625) wide, r the radius of its
-    ''' contact area; a tire within half that width laterally and 72 in fore-aft of an earlier tire is
-    ''' the same coverage (rigid tandem rule), as in modCoverageToPass.
+    ''' from the airplane centre line, for rows 1..NAC and the second-gear rows of WFBF/WFBN
+    ''' airplanes (the same rows as LEDFAA_to_LEAF_Rigid). The centre line wanders normally with
+    ''' standard deviation 30.435 in; each tire covers a strip 2 r Sqrt(0.625) wide, r the radius of
+    ''' its contact area, and a tire within half that width laterally and 72 in fore-aft of an earlier
+    ''' tire of its gear is the same coverage (rigid tandem rule), as in modCoverageToPass.
     ''' </summary>
     Public Sub CoverageToPassRigid()
         Dim i As Short, Row As Short
@@ -234,18 +234,45 @@ Module modRigidAnalysis
         Next i
     End Sub
 
+    ''' <summary>
+    ''' CtoP of one row. Its gear stands at the library distance from the centre line on each side
+    ''' (see InitACLib): (TT + TS) / 2; C-5 and C-17A TT + (TS + TG) / 2; a gear with TS = 0 alone on
+    ''' the centre line; four-gear airplanes (libIGear 4) the body gear at (TT + TG) / 2 and the wing
+    ''' gear TT + TS further out, a WFBF/WFBN row only its own gear, another row both.
+    ''' </summary>
     Private Sub GearCtoP(ByVal Row As Short, ByVal IL As Short, ByVal SecondGear As Boolean)
         Const SigmaW As Single = 30.435
-        Dim First As Short, Last As Short, j As Short, m As Short, k As Short
-        Dim W As Single, Xc As Single, D As Single
+        Dim First As Short, Last As Short, j As Short, m As Short, k As Short, g As Short, NG As Short
+        Dim W As Single, Xr As Single, C As Single, D As Single
+        Dim Cen(4) As Single, Sgn(4) As Single
         W = CSng(2 * Math.Sqrt(AC(IL).libGL * AC(IL).libMGpcnt / AC(IL).libNTires / AC(IL).libCP / Math.PI) * Math.Sqrt(0.625))
-        ' The gear path is centred on the mean lateral tire position of the library airplane.
-        Xc = 0
-        For j = 1 To AC(IL).libNTires
-            Xc = Xc + AC(IL).libTX(j)
-        Next j
-        Xc = Xc / AC(IL).libNTires
         GearTires(IL, SecondGear, First, Last)
+        Xr = 0
+        For j = First To Last
+            Xr = Xr + AC(IL).libTX(j)
+        Next j
+        Xr = Xr / (Last - First + 1)
+
+        ' Gear centres Cen(g); Sgn(g) = -1 for the mirrored gear of the other side.
+        C = (AC(IL).libTT + AC(IL).libTS) / 2
+        If AC(IL).libACName = "C-5" Or AC(IL).libACName = "C-17A" Then C = AC(IL).libTT + (AC(IL).libTS + AC(IL).libTG) / 2
+        NG = 2
+        If AC(IL).libIGear = 4 Then
+            C = (AC(IL).libTT + AC(IL).libTG) / 2
+            If Not TwoGears(IL) Then
+                NG = 4
+                Cen(3) = C + AC(IL).libTT + AC(IL).libTS : Sgn(3) = 1
+                Cen(4) = -Cen(3) : Sgn(4) = -1
+            ElseIf Not SecondGear Then
+                C = C + AC(IL).libTT + AC(IL).libTS
+            End If
+        ElseIf AC(IL).libTS = 0 Then
+            C = 0
+            NG = 1
+        End If
+        Cen(1) = C : Sgn(1) = 1
+        Cen(2) = -C : Sgn(2) = -1
+
         Dim Keep(Last) As Boolean
         For j = First To Last
             Keep(j) = True
@@ -255,12 +282,14 @@ Module modRigidAnalysis
         Next j
         For k = 1 To 41
             CtoP(Row, k) = 0
-            For j = First To Last
-                If Keep(j) Then
-                    D = Math.Abs(AC(IL).libTX(j) - Xc - (k - 1) * 10)
-                    CtoP(Row, k) = CtoP(Row, k) + GaussArea(D - W / 2, D + W / 2, SigmaW)
-                End If
-            Next j
+            For g = 1 To NG
+                For j = First To Last
+                    If Keep(j) Then
+                        D = Math.Abs(Cen(g) + Sgn(g) * (AC(IL).libTX(j) - Xr) - (k - 1) * 10)
+                        CtoP(Row, k) = CtoP(Row, k) + GaussArea(D - W / 2, D + W / 2, SigmaW)
+                    End If
+                Next j
+            Next g
         Next k
     End Sub
 
