@@ -486,7 +486,9 @@ Module modRigidAnalysis
                 OutText = OutText & LPad(6, CStr(Row)) & LPad(24, ACName(i) & " 2nd gear") & LPad(12, "") & LPad(12, "") & LPad(12, "") & LPad(12, Format(OverlayStress(Row), "0.0")) & LPad(12, Format(PCCStress(Row), "0.0")) & NL
             End If
         Next i
-        OutText = OutText & NL & "CDF = " & Format(CDFPic, "0.000") & ", CDFU = " & Format(PcntCDFU, "0.0") & " %" & NL
+        OutText = OutText & NL
+        If Not OverlayRigOnRig Then OutText = OutText & "CDF = " & Format(CDFPic, "0.000") & ", "
+        OutText = OutText & "CDFU = " & Format(PcntCDFU, "0.0") & " %" & NL
         If LifeComputation Then OutText = OutText & "Structural life = " & Format(LifeStr, "0.0") & " years" & NL
         If OverlayRigOnRig Then
             OutText = OutText & "SCI = " & Format(SCIB, "0") & ", terminal SCI = " & Format(SCIE, "0") & NL
