@@ -88,12 +88,14 @@ Partial Module FEDFAA1
     End Sub
 
     ''' <summary>Builds the standard explanations: NotDefaultLife, NonStandardStr, and BadACList with GoodACList
-    ''' (the section has airplanes and every one of them is in the library).</summary>
+    ''' (the section has airplanes and every one of them is in the library). StandardStr is set for the
+    ''' current section by the rule of DrawStructure, for the report of a section not drawn yet.</summary>
     Public Sub StandardMsgs()
         Dim k As Short
+        StandardStr = Not (DesignType = 1 And NPLayers = 2)
         NotDefaultLife = "The design life is not the standard" & NL & "design life of 20 years." & NL
-        NonStandardStr = "The structure has a layer of undefined" & NL & "material, whose modulus is set by the user." & NL & _
-            "Such a structure is not a standard structure." & NL
+        NonStandardStr = "The structure is not a standard structure:" & NL & "it has a layer of undefined material or a" & NL & _
+            "layer arrangement outside the standard design." & NL
         GoodACList = NAC > 0
         BadACList = "These airplanes are not in the airplane library:" & NL
         For k = 1 To NAC
