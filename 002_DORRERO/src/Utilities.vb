@@ -27,7 +27,8 @@ Partial Module FEDFAA1
                 Value = CSng(CDbl(Entry))
                 Return True
             End If
-            MsgBoxDQ("""" & Entry & """ is not a number." & NL2 & "Enter a number, or click Cancel to retain the old value.", MsgBoxStyle.OkOnly, Title)
+            S = """" & Entry & """ is not a number." & NL2 & "Enter a number, or click Cancel to retain the old value."
+            Ret = MsgBoxDQ(S, 0, Title)
         Loop
     End Function
 
