@@ -4,7 +4,7 @@ Imports System.Threading
 ''' Runs the program's windows on one UI thread with its own message loop, as the program does,
 ''' and answers the message and input boxes that the windows raise, recording their texts.
 ''' </summary>
-Public Module UI
+Friend Module UI
     Private Host As Form
     Private WithEvents Answerer As System.Windows.Forms.Timer
     ''' <summary>Answers for the next boxes, in order: a MsgBoxResult, or a String for an input box.
@@ -54,7 +54,7 @@ Public Module UI
                 For Each o In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot Host).ToList()
                     If Not TypeOf o Is frmStartup Then o.Dispose()
                 Next
-                f = My.MyProject.Forms.frmStartup
+                f = Global.DORRERO.My.MyProject.Forms.frmStartup
                 If f.Visible Then f.Hide()
                 f.Show()
             End Sub)
