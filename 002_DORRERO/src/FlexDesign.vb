@@ -293,75 +293,118 @@ Module modDesignFlex
     End Sub
 
     ''' <summary>
-    ''' Coverages per pass CP(i, k) of every airplane row i at the lateral positions k = 1..41,
-    ''' (k - 1) * 10 in from the centre line of the gear, at the depth Depth (AC 150/5320-6E): the
-    ''' effective tire width is the contact width plus the depth (response lines at a 1:2 slope from
-    ''' the tire edges); tires of one axle whose effective widths overlap act as one wide tire; each
-    ''' axle of a tandem is a coverage of its own; the gear wanders normally with a standard
-    ''' deviation of 30.435 in. TireX is across the direction of travel, TireY along it.
+    ''' Coverages per pass CP(row, k) at the lateral positions k = 1..41, (k - 1) * 10 in from the
+    ''' airplane centre line, at the depth Depth, for the rows of LEDFAA_to_LEAF_Rigid (one per
+    ''' airplane, then the second gear of each WFBF/WFBN airplane).
     ''' </summary>
     Private Sub FlexCoverages(ByVal Depth As Single, ByRef CP(,) As Single)
+        Dim i As Short, Row As Short
+        Row = NAC
+        For i = 1 To NAC
+            FlexRowCoverages(i, LibIndex(i), False, Depth, CP)
+            If AC(LibIndex(i)).libGear = "WFBF" Or AC(LibIndex(i)).libGear = "WFBN" Then
+                Row = Row + 1
+                FlexRowCoverages(Row, LibIndex(i), True, Depth, CP)
+            End If
+        Next i
+    End Sub
+
+    ''' <summary>
+    ''' CP of one row, after AC 150/5320-6E for flexible pavements: the effective width of a tire at
+    ''' the depth is its contact width plus the depth (response lines at a 1:2 slope from the tire
+    ''' edges); the tires of one axle line whose effective widths overlap act as one wide tire; each
+    ''' axle of a tandem is a coverage of its own; the centre line wanders normally with a standard
+    ''' deviation of 30.435 in. The contact width is 2 r Sqrt(0.625), r the radius of the contact
+    ''' area, and the gears stand across the lane as in CoverageToPassRigid (library TT, TS, TG).
+    ''' TireX is across the direction of travel, TireY along it.
+    ''' </summary>
+    Private Sub FlexRowCoverages(ByVal Row As Short, ByVal IL As Short, ByVal SecondGear As Boolean, ByVal Depth As Single, ByRef CP(,) As Single)
         Const SigmaW As Single = 30.435
-        Dim I As Short, K As Short, J As Integer, J2 As Integer, N As Integer, NA As Integer, NM As Integer
-        Dim XC As Single, W As Single, Y0 As Single, Sum As Single
-        Dim XL() As Single, XR() As Single, AL() As Single, AR() As Single, ML() As Single, MR() As Single
+        Dim K As Short, G As Short, NG As Short, J As Integer, J2 As Integer, N As Integer, NT As Integer, NA As Integer, NM As Integer
+        Dim C As Single, XMid As Single, W As Single, Y0 As Single, Sum As Single
+        Dim Cen(4) As Single, Sgn(4) As Single
+        Dim XL() As Single, XR() As Single, YT() As Single, AL() As Single, AR() As Single, ML() As Single, MR() As Single
         Dim Used() As Boolean
-        For I = 1 To NAC + NextraAC
-            With CallAC(I)
-                N = .NTires
-                ReDim XL(N), XR(N), AL(N), AR(N), ML(N), MR(N), Used(N)
-                XC = 0
+
+        ' Gear centres Cen(g); Sgn(g) = -1 for the mirrored gear of the other side.
+        C = (AC(IL).libTT + AC(IL).libTS) / 2
+        If AC(IL).libACName = "C-5" Or AC(IL).libACName = "C-17A" Then C = AC(IL).libTT + (AC(IL).libTS + AC(IL).libTG) / 2
+        NG = 2
+        If AC(IL).libIGear = 4 Then
+            C = (AC(IL).libTT + AC(IL).libTG) / 2
+            If Not (AC(IL).libGear = "WFBF" Or AC(IL).libGear = "WFBN") Then
+                NG = 4
+                Cen(3) = C + AC(IL).libTT + AC(IL).libTS : Sgn(3) = 1
+                Cen(4) = -Cen(3) : Sgn(4) = -1
+            ElseIf Not SecondGear Then
+                C = C + AC(IL).libTT + AC(IL).libTS
+            End If
+        ElseIf AC(IL).libTS = 0 Then
+            C = 0
+            NG = 1
+        End If
+        Cen(1) = C : Sgn(1) = 1
+        Cen(2) = -C : Sgn(2) = -1
+
+        With CallAC(Row)
+            N = .NTires
+            NT = N * NG
+            ReDim XL(NT), XR(NT), YT(NT), AL(NT), AR(NT), ML(NT), MR(NT), Used(NT)
+            XMid = 0
+            For J = 1 To N
+                XMid = XMid + CSng(.TireX(J)) / N
+            Next J
+            For G = 1 To NG
                 For J = 1 To N
-                    XC = XC + CSng(.TireX(J)) / N
-                Next J
-                For J = 1 To N
-                    ' Contact width of a tire: the 1.6:1 ellipse of the contact area (load / pressure),
-                    ' 2 r Sqrt(0.625) as in modCoverageToPass.
                     W = CSng(2 * Math.Sqrt(.GearLoad / N / .TirePress(J) / Math.PI) * Math.Sqrt(0.625)) + Depth
-                    XL(J) = CSng(.TireX(J)) - XC - W / 2
-                    XR(J) = XL(J) + W
+                    J2 = (G - 1) * N + J
+                    XL(J2) = Cen(G) + Sgn(G) * (CSng(.TireX(J)) - XMid) - W / 2
+                    XR(J2) = XL(J2) + W
+                    YT(J2) = CSng(.TireY(J))
                 Next J
-                NM = 0
-                For J = 1 To N
-                    If Not Used(J) Then
-                        ' The tires of this axle, sorted by their left edge, then merged where they overlap.
-                        NA = 0
-                        For J2 = J To N
-                            If Not Used(J2) And Math.Abs(.TireY(J2) - .TireY(J)) < 1 Then
-                                Used(J2) = True
-                                NA = NA + 1
-                                K = NA
-                                Do While K > 1
-                                    If AL(K - 1) <= XL(J2) Then Exit Do
-                                    AL(K) = AL(K - 1) : AR(K) = AR(K - 1)
-                                    K = K - 1
-                                Loop
-                                AL(K) = XL(J2) : AR(K) = XR(J2)
-                            End If
-                        Next J2
-                        NM = NM + 1
-                        ML(NM) = AL(1) : MR(NM) = AR(1)
-                        For J2 = 2 To NA
-                            If AL(J2) <= MR(NM) Then
-                                If AR(J2) > MR(NM) Then MR(NM) = AR(J2)
-                            Else
-                                NM = NM + 1
-                                ML(NM) = AL(J2) : MR(NM) = AR(J2)
-                            End If
-                        Next J2
+            Next G
+        End With
+
+        ' Merged bands ML..MR: the tires of each axle line, sorted by left edge, joined where they overlap.
+        NM = 0
+        For J = 1 To NT
+            If Not Used(J) Then
+                NA = 0
+                For J2 = J To NT
+                    If Not Used(J2) And Math.Abs(YT(J2) - YT(J)) < 1 Then
+                        Used(J2) = True
+                        NA = NA + 1
+                        K = NA
+                        Do While K > 1
+                            If AL(K - 1) <= XL(J2) Then Exit Do
+                            AL(K) = AL(K - 1) : AR(K) = AR(K - 1)
+                            K = K - 1
+                        Loop
+                        AL(K) = XL(J2) : AR(K) = XR(J2)
                     End If
-                Next J
-            End With
-            For K = 1 To 41
-                Y0 = (K - 1) * 10
-                Sum = 0
-                For J = 1 To NM
-                    ' The point Y0 is under the tire band when the wander puts the band over it.
-                    Sum = Sum + CDF.GaussArea(Y0 - MR(J), Y0 - ML(J), SigmaW)
-                Next J
-                CP(I, K) = Sum
-            Next K
-        Next I
+                Next J2
+                NM = NM + 1
+                ML(NM) = AL(1) : MR(NM) = AR(1)
+                For J2 = 2 To NA
+                    If AL(J2) <= MR(NM) Then
+                        If AR(J2) > MR(NM) Then MR(NM) = AR(J2)
+                    Else
+                        NM = NM + 1
+                        ML(NM) = AL(J2) : MR(NM) = AR(J2)
+                    End If
+                Next J2
+            End If
+        Next J
+
+        For K = 1 To 41
+            Y0 = (K - 1) * 10
+            Sum = 0
+            For J = 1 To NM
+                ' The point Y0 is covered when the wander puts a band over it.
+                Sum = Sum + CDF.GaussArea(Y0 - MR(J), Y0 - ML(J), SigmaW)
+            Next J
+            CP(Row, K) = Sum
+        Next K
     End Sub
 
     ''' <summary>
