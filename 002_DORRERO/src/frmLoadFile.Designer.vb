@@ -92,7 +92,9 @@ Partial Class frmLoadFile
         Me.grdDesignAC.AllowUserToDeleteRows = False
         Me.grdDesignAC.AllowUserToResizeRows = False
         Me.grdDesignAC.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
-        Me.grdDesignAC.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.grdDesignAC.ColumnHeadersDefaultCellStyle.WrapMode = System.Windows.Forms.DataGridViewTriState.True
+        Me.grdDesignAC.ColumnHeadersHeight = 34
+        Me.grdDesignAC.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.DisableResizing
         Me.grdDesignAC.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colName, Me.colGrossWt, Me.colDepartures, Me.colGrowth})
         Me.grdDesignAC.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.grdDesignAC.Location = New System.Drawing.Point(11, 25)
@@ -110,7 +112,7 @@ Partial Class frmLoadFile
         Me.colName.HeaderText = "Name"
         Me.colName.Name = "colName"
         Me.colName.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
-        Me.colName.Width = 140
+        Me.colName.Width = 130
         '
         'colGrossWt
         '
@@ -118,7 +120,7 @@ Partial Class frmLoadFile
         Me.colGrossWt.HeaderText = "Gross Weight"
         Me.colGrossWt.Name = "colGrossWt"
         Me.colGrossWt.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
-        Me.colGrossWt.Width = 90
+        Me.colGrossWt.Width = 100
         '
         'colDepartures
         '
@@ -126,7 +128,7 @@ Partial Class frmLoadFile
         Me.colDepartures.HeaderText = "Annual Departures"
         Me.colDepartures.Name = "colDepartures"
         Me.colDepartures.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
-        Me.colDepartures.Width = 85
+        Me.colDepartures.Width = 90
         '
         'colGrowth
         '
@@ -134,7 +136,7 @@ Partial Class frmLoadFile
         Me.colGrowth.HeaderText = "% Annual Growth"
         Me.colGrowth.Name = "colGrowth"
         Me.colGrowth.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
-        Me.colGrowth.Width = 85
+        Me.colGrowth.Width = 90
         '
         'lblLibrary
         '

@@ -74,12 +74,14 @@ Friend Class frmLoadFile
     End Sub
 
     ''' <summary>
-    ''' Runs on the first Show and each time frmViewGear gives the window back: saves a gross load
-    ''' changed in the gear view, refills the grid and reselects the row grdDesignACRow (1-based).
+    ''' Runs on the first Show and each time frmViewGear gives the window back: hides frmStructure
+    ''' (Closed shows it again), saves a gross load changed in the gear view, refills the grid and
+    ''' reselects the row grdDesignACRow (1-based).
     ''' </summary>
     Private Sub frmLoadFile_VisibleChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.VisibleChanged
         Dim IC As Short
         If Not Me.Visible Then Exit Sub
+        frmStructure.DefInstance.Visible = False
         If GearViewOpen Then
             GearViewOpen = False
             For IC = 1 To NAC
@@ -94,7 +96,6 @@ Friend Class frmLoadFile
     End Sub
 
     Private Sub frmLoadFile_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
-        frmStructure.DefInstance.Visible = False
         ' In demo mode a click is posted to the hidden cmdDemo button.
         If DEMO.DemoState = True Then
             DEMO.ClickButtonPost(Me.cmdDemo.Handle.ToInt32)
@@ -312,6 +313,8 @@ Friend Class frmLoadFile
         Next IC
         GearViewOpen = True
         frmViewGear.DefInstance.Show()
+        ' frmViewGear's Activated hides this window too; hiding it here does not wait for activation.
+        Me.Visible = False
     End Sub
 
     Private Sub cmdCDFGraph_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCDFGraph.Click
