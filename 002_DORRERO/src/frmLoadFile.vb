@@ -58,7 +58,7 @@ Friend Class frmLoadFile
 
     Private Sub frmLoadFile_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim LI As Short
-        ' The form opens at frmStructure's position, and Activated hides frmStructure. Closed moves
+        ' The form opens at frmStructure's position, and VisibleChanged hides frmStructure. Closed moves
         ' frmStructure back to this form's position and shows it, so the two swap in place.
         Me.Left = frmStructure.DefInstance.Left
         Me.Top = frmStructure.DefInstance.Top
