@@ -880,6 +880,7 @@ Skip2:
                     SavelstSectsListIndex = ISect - 1
                     If Not ButtonCopy Then
                         SectName = jobSectName(ISect)
+                        Call SetCurrentSectData() ' Mono raises SelectedIndexChanged after MouseDown, so the drop needs the data now
                         ' DoDragDrop does not return until the drag ends. SectName is set first so
                         ' that the drop handler can offer it as the new name.
                         lstSects.DoDragDrop(lstSects.Items(ISect - 1), DragDropEffects.Copy)
@@ -1166,7 +1167,7 @@ Skip2:
             k = CShort(-1)
             For j = 0 To lstJobs.Items.Count - 1
                 Debug.WriteLine(CStr(j) & VB6.GetItemString(lstJobs, j))
-                If LCase(VB6.GetItemString(lstJobs, j)) = InputFileName Then ColdCopySect = j
+                If LCase(VB6.GetItemString(lstJobs, j)) = LCase(InputFileName) Then ColdCopySect = j
                 If VB6.GetItemString(lstJobs, j) = "Samples" Then k = j
             Next j
             If ColdCopySect = CShort(-1) Or k = CShort(-1) Then
@@ -1238,12 +1239,12 @@ Skip2:
                 Call PushButton(cmdStructure)
                 Exit Sub
             End If
-' Cleanup runs on Cancel too. It looks for the list entry "DEMOJOB" by exact, case-sensitive
-' match.
+' Cleanup runs on Cancel too. It looks for the demo job "DemoJob01" (the name the dialog suggests),
+' ignoring case.
 SkipItemDelete:
             ColdCopySect = CShort(-1)
             For j = 0 To lstJobs.Items.Count - 1
-                If VB6.GetItemString(lstJobs, j) = "DEMOJOB" Then ColdCopySect = j : Exit For
+                If UCase(VB6.GetItemString(lstJobs, j)) = "DEMOJOB01" Then ColdCopySect = j : Exit For
             Next j
             If Not ColdCopySect = CShort(-1) Then
                 lstJobs.SelectedIndex = ColdCopySect
