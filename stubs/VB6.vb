@@ -5,12 +5,9 @@
 ' RadioButtonArray. The members sit in a Module so that "VB6.Format" resolves both through
 ' "Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6" and "Imports Microsoft.VisualBasic.Compatibility".
 Imports System.ComponentModel
-Imports System.Drawing
 Imports System.Globalization
-Imports System.Linq
 Imports System.Text
 Imports System.Text.RegularExpressions
-Imports System.Windows.Forms
 
 Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
 

@@ -3,9 +3,7 @@
 ' AboutBox.vb names. No Windows DLL is called: Mono has none of these entry points. This file is
 ' a part of DORRERO's own module modWindows (DORRERO.vbproj compiles it); the module's variables
 ' are declared in another part.
-Imports System.Collections.Generic
 Imports System.Reflection
-Imports System.Windows.Forms
 
 Partial Module modWindows
 
