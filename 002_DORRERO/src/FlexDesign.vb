@@ -321,30 +321,12 @@ Module modDesignFlex
     Private Sub FlexRowCoverages(ByVal Row As Short, ByVal IL As Short, ByVal SecondGear As Boolean, ByVal Depth As Single, ByRef CP(,) As Single)
         Const SigmaW As Single = 30.435
         Dim K As Short, G As Short, NG As Short, J As Integer, J2 As Integer, N As Integer, NT As Integer, NA As Integer, NM As Integer
-        Dim C As Single, XMid As Single, W As Single, Y0 As Single, Sum As Single
+        Dim XMid As Single, W As Single, Y0 As Single, Sum As Single
         Dim Cen(4) As Single, Sgn(4) As Single
         Dim XL() As Single, XR() As Single, YT() As Single, AL() As Single, AR() As Single, ML() As Single, MR() As Single
         Dim Used() As Boolean
 
-        ' Gear centres Cen(g); Sgn(g) = -1 for the mirrored gear of the other side.
-        C = (AC(IL).libTT + AC(IL).libTS) / 2
-        If AC(IL).libACName = "C-5" Or AC(IL).libACName = "C-17A" Then C = AC(IL).libTT + (AC(IL).libTS + AC(IL).libTG) / 2
-        NG = 2
-        If AC(IL).libIGear = 4 Then
-            C = (AC(IL).libTT + AC(IL).libTG) / 2
-            If Not (AC(IL).libGear = "WFBF" Or AC(IL).libGear = "WFBN") Then
-                NG = 4
-                Cen(3) = C + AC(IL).libTT + AC(IL).libTS : Sgn(3) = 1
-                Cen(4) = -Cen(3) : Sgn(4) = -1
-            ElseIf Not SecondGear Then
-                C = C + AC(IL).libTT + AC(IL).libTS
-            End If
-        ElseIf AC(IL).libTS = 0 Then
-            C = 0
-            NG = 1
-        End If
-        Cen(1) = C : Sgn(1) = 1
-        Cen(2) = -C : Sgn(2) = -1
+        NG = GearCentres(IL, SecondGear, Cen, Sgn)
 
         With CallAC(Row)
             N = .NTires

@@ -234,26 +234,10 @@ Module modRigidAnalysis
         Next i
     End Sub
 
-    ''' <summary>
-    ''' CtoP of one row. Its gear stands at the library distance from the centre line on each side
-    ''' (see InitACLib): (TT + TS) / 2; C-5 and C-17A TT + (TS + TG) / 2; a gear with TS = 0 alone on
-    ''' the centre line; four-gear airplanes (libIGear 4) the body gear at (TT + TG) / 2 and the wing
-    ''' gear TT + TS further out, a WFBF/WFBN row only its own gear, another row both.
-    ''' </summary>
-    Private Sub GearCtoP(ByVal Row As Short, ByVal IL As Short, ByVal SecondGear As Boolean)
-        Const SigmaW As Single = 30.435
-        Dim First As Short, Last As Short, j As Short, m As Short, k As Short, g As Short, NG As Short
-        Dim W As Single, Xr As Single, C As Single, D As Single
-        Dim Cen(4) As Single, Sgn(4) As Single
-        W = CSng(2 * Math.Sqrt(AC(IL).libGL * AC(IL).libMGpcnt / AC(IL).libNTires / AC(IL).libCP / Math.PI) * Math.Sqrt(0.625))
-        GearTires(IL, SecondGear, First, Last)
-        Xr = 0
-        For j = First To Last
-            Xr = Xr + AC(IL).libTX(j)
-        Next j
-        Xr = Xr / (Last - First + 1)
-
-        ' Gear centres Cen(g); Sgn(g) = -1 for the mirrored gear of the other side.
+    ''' <summary>Gear centres Cen(g) across the lane from the airplane centre line, Sgn(g) = -1 for the
+    ''' mirrored gear of the other side; returns the number of gears NG.</summary>
+    Friend Function GearCentres(ByVal IL As Short, ByVal SecondGear As Boolean, ByRef Cen() As Single, ByRef Sgn() As Single) As Short
+        Dim C As Single, NG As Short
         C = (AC(IL).libTT + AC(IL).libTS) / 2
         If AC(IL).libACName = "C-5" Or AC(IL).libACName = "C-17A" Then C = AC(IL).libTT + (AC(IL).libTS + AC(IL).libTG) / 2
         NG = 2
@@ -272,6 +256,29 @@ Module modRigidAnalysis
         End If
         Cen(1) = C : Sgn(1) = 1
         Cen(2) = -C : Sgn(2) = -1
+        Return NG
+    End Function
+
+    ''' <summary>
+    ''' CtoP of one row. Its gear stands at the library distance from the centre line on each side
+    ''' (see InitACLib): (TT + TS) / 2; C-5 and C-17A TT + (TS + TG) / 2; a gear with TS = 0 alone on
+    ''' the centre line; four-gear airplanes (libIGear 4) the body gear at (TT + TG) / 2 and the wing
+    ''' gear TT + TS further out, a WFBF/WFBN row only its own gear, another row both.
+    ''' </summary>
+    Private Sub GearCtoP(ByVal Row As Short, ByVal IL As Short, ByVal SecondGear As Boolean)
+        Const SigmaW As Single = 30.435
+        Dim First As Short, Last As Short, j As Short, m As Short, k As Short, g As Short, NG As Short
+        Dim W As Single, Xr As Single, D As Single
+        Dim Cen(4) As Single, Sgn(4) As Single
+        W = CSng(2 * Math.Sqrt(AC(IL).libGL * AC(IL).libMGpcnt / AC(IL).libNTires / AC(IL).libCP / Math.PI) * Math.Sqrt(0.625))
+        GearTires(IL, SecondGear, First, Last)
+        Xr = 0
+        For j = First To Last
+            Xr = Xr + AC(IL).libTX(j)
+        Next j
+        Xr = Xr / (Last - First + 1)
+
+        NG = GearCentres(IL, SecondGear, Cen, Sgn)
 
         Dim Keep(Last) As Boolean
         For j = First To Last
