@@ -1347,7 +1347,7 @@ SkipItemDelete:
                 S = "There are no sections" & NL
                 S = S & "to delete." & NL2
                 S = S & "No action will be taken."
-                Ret = MsgBoxDQ(S, 0, "Duplicating a Section")
+                Ret = MsgBoxDQ(S, 0, "Deleting a Section")
             ElseIf JobName = "Samples" Then
                 S = "Job Samples is part of the system." & NL
                 S = S & "Sections cannot be deleted." & NL2

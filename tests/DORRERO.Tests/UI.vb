@@ -82,10 +82,15 @@ Friend Module UI
             Dim isMsg = f.GetType().Name.Contains("MessageBox")
             Dim box = f.Controls.OfType(Of TextBox)().FirstOrDefault()
             If Not isMsg And (box Is Nothing Or f.AcceptButton Is Nothing) Then Continue For
-            Shown.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+            ' Mono draws a message box's text, which it keeps in a field; its default button has the focus.
+            Dim Said = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Shown.Add(f.Text & ": " & String.Join(" ", If(Said Is Nothing, {}, {CStr(Said.GetValue(f))}).Concat(f.Controls.Cast(Of Control).Select(Function(c) c.Text))))
             Dim a = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
-            If isMsg Then
-                f.DialogResult = If(a Is Nothing, If(f.AcceptButton IsNot Nothing, f.AcceptButton.DialogResult, DialogResult.OK), CType(CInt(a), DialogResult))
+            Dim Pressed As Button = If(TryCast(f.ActiveControl, Button), TryCast(f.AcceptButton, Button))
+            If isMsg And a Is Nothing And Pressed IsNot Nothing Then
+                Pressed.PerformClick()
+            ElseIf isMsg Then
+                f.DialogResult = If(a Is Nothing, DialogResult.OK, CType(CInt(a), DialogResult))
             ElseIf a Is Nothing Then
                 f.CancelButton.PerformClick()
             Else
