@@ -45,6 +45,20 @@ Public Class StartupWindowTests
         Return st
     End Function
 
+    ''' <summary>Runs the action on the UI thread once the current call has returned, so that a modal
+    ''' window it opens can then be driven by later UI.Run calls.</summary>
+    Friend Shared Sub Later(ByVal Action As Action)
+        UI.Run(Sub()
+                   Dim T As New Timer With {.Interval = 10}
+                   AddHandler T.Tick, Sub()
+                                          T.Stop()
+                                          T.Dispose()
+                                          Action()
+                                      End Sub
+                   T.Start()
+               End Sub)
+    End Sub
+
     ''' <summary>Runs the start-up window's Load again (the program reads DORRERO1.xml there).</summary>
     Friend Shared Sub Reload(ByVal st As frmStartup)
         GetType(frmStartup).GetMethod("frmStartup_Load", Flags).Invoke(st, {st, EventArgs.Empty})
@@ -90,7 +104,7 @@ Public Class StartupWindowTests
             Function(s) s("Name").InnerText & ":" & String.Concat(s.SelectNodes("Layer/Code").Cast(Of XmlNode).Select(Function(c) " " & c.InnerText))).ToArray()
     End Function
 
-    Private Shared Function Items(ByVal l As ListBox) As String()
+    Friend Shared Function Items(ByVal l As ListBox) As String()
         Return l.Items.Cast(Of Object).Select(Function(o) o.ToString()).ToArray()
     End Function
 
@@ -98,7 +112,7 @@ Public Class StartupWindowTests
         st.lstJobs.SelectedIndex = st.lstJobs.Items.IndexOf(Job)
     End Sub
 
-    Private Shared Sub Raise(ByVal c As Control, ByVal Method As String, ByVal e As EventArgs)
+    Friend Shared Sub Raise(ByVal c As Control, ByVal Method As String, ByVal e As EventArgs)
         c.GetType().GetMethod(Method, Flags, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
     End Sub
 

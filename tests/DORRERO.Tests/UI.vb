@@ -67,7 +67,7 @@ Friend Module UI
                                 Host = New Form With {.ShowInTaskbar = False, .Opacity = 0}
                                 Answerer = New System.Windows.Forms.Timer With {.Interval = 100}
                                 Answerer.Start()
-                                AddHandler Host.Load, Sub() ready.Set()
+                                AddHandler Application.Idle, Sub() ready.Set() ' once the loop runs: Mono raises Load before Invoke can reach this thread
                                 Application.Run(Host)
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)
