@@ -41,7 +41,9 @@ Public Class StartupWindowTests
                    Reload(st)
                End Sub)
         UI.Shown.Clear()
+        UI.Answers.Clear()
         Captions.Clear()
+        Dialogs.Clear()
         Return st
     End Function
 
@@ -84,8 +86,8 @@ Public Class StartupWindowTests
         Next
     End Sub
 
-    ''' <summary>Answers a name prompt: Nothing cancels it, otherwise the text (Nothing kept as the
-    ''' suggestion when Typed is Nothing) is confirmed with OK. The suggestion goes to Suggested.</summary>
+    ''' <summary>Answers a name prompt with Cancel, or with OK after typing Typed over the suggestion
+    ''' (Nothing keeps it). The suggestion goes to Suggested.</summary>
     Friend Shared Function Name(ByVal Typed As String, Optional ByVal Suggested As List(Of String) = Nothing, Optional ByVal Cancel As Boolean = False) As Action(Of Form)
         Return Sub(f)
                    Dim d = DirectCast(f, dlgFileName)
