@@ -78,7 +78,7 @@ Friend Module UI
 
     Private Sub Answerer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Modal Then Continue For
+            If Not f.Modal Or f.InvokeRequired Then Continue For ' boxes of this thread only
             Dim isMsg = f.GetType().Name.Contains("MessageBox")
             Dim box = f.Controls.OfType(Of TextBox)().FirstOrDefault()
             If Not isMsg And (box Is Nothing Or f.AcceptButton Is Nothing) Then Continue For
