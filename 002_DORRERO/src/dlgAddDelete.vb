@@ -60,7 +60,7 @@ Friend Class dlgAddDelete
                 S = S & NL & "No more can be added."
                 Ret = MsgBoxDQ(S, 0, "Too Many Layers")
                 Exit Sub
-            ElseIf DesignType = OverlayRigOnRig And NPLayers = 6 Then
+            ElseIf OverlayRigOnRig And NPLayers = 6 Then
                 SS = VB6.Format(MAXLAYERS, "0")
                 S = "The maximum number of layers allowed"
                 S = S & NL & "in a structure is 6."
@@ -192,6 +192,8 @@ Friend Class dlgAddDelete
 
         ' Moves the dialog right by Width/1.3, e.g. a 260-pixel-wide dialog moves 200 pixels.
         Me.Left = Me.Left + (Me.Width) / 1.3
+        ' Under Mono the client area comes out shorter than designed: it is made to reach below OK again.
+        Me.ClientSize = New Size(Me.ClientSize.Width, 2 * (cmdOK.Bottom + 3) - Me.ClientSize.Height) ' OK, anchored to no edge, moves down half as much
     End Sub
 
     Private Sub dlgAddDelete_Closed(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
