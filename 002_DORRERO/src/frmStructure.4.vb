@@ -73,6 +73,7 @@ Partial Friend Class frmStructure
                     FEDFAA1.ISect = lstStrFiles.SelectedIndex + 1
 
                     FEDFAA1.SetCurrentSectData()
+                    CheckAdvisoryRequirements() ' the P-208 note of the section now shown
                     DrawStructure()
 
                 End If

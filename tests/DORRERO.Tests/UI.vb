@@ -78,15 +78,16 @@ Friend Module UI
 
     Private Sub Answerer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Answerer.Tick
         For Each f In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Modal Then Continue For
+            If Not f.Modal Or f.InvokeRequired Then Continue For ' boxes of this thread only
             Dim isMsg = f.GetType().Name.Contains("MessageBox")
             Dim box = f.Controls.OfType(Of TextBox)().FirstOrDefault()
             If Not isMsg And (box Is Nothing Or f.AcceptButton Is Nothing) Then Continue For
             Shown.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
             Dim a = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
             If isMsg And a Is Nothing And f.AcceptButton IsNot Nothing Then
-                ' Mono's message box buttons set the result in their Click handlers, not through DialogResult.
-                f.AcceptButton.PerformClick()
+                ' Mono's message box buttons set the result in their Click handlers, not through DialogResult;
+                ' the default button is the one with the focus.
+                CType(If(TypeOf f.ActiveControl Is Button, f.ActiveControl, f.AcceptButton), IButtonControl).PerformClick()
             ElseIf isMsg Then
                 f.DialogResult = If(a Is Nothing, If(f.AcceptButton IsNot Nothing, f.AcceptButton.DialogResult, DialogResult.OK), CType(CInt(a), DialogResult))
             ElseIf a Is Nothing Then
