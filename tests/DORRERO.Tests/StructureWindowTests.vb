@@ -118,9 +118,13 @@ Public Class StructureWindowTests
         Dlg.Stop()
     End Sub
 
+    ''' <summary>Set when dlgAddDelete showed OK or Cancel outside its window.</summary>
+    Friend Shared DialogCut As Boolean
+
     ''' <summary>dlgAddDelete: choose Add (0) or Delete (1), then OK.</summary>
     Friend Shared Function AddOrDelete(ByVal Opt As Integer) As Action(Of dlgAddDelete)
         Return Sub(d)
+                   If d.cmdOK.Bottom > d.ClientSize.Height Or d.cmdCancel.Bottom > d.ClientSize.Height Then DialogCut = True
                    If Opt = 0 Then d._optAddDelete_0.Checked = True Else d._optAddDelete_1.Checked = True
                    d.cmdOK.PerformClick()
                End Sub
@@ -180,10 +184,10 @@ Public Class StructureWindowTests
         Dim f As frmStructure = OpenStructure("Samples", "RigidNew")
         UI.Run(Sub()
                    f.cmdModifyStr.PerformClick()
+                   Assert.Equal("&Modify Structure", f.cmdModifyStr.Text)
                    f.cmdAddDelete.PerformClick()
                    f.cmdLife.PerformClick()
                    Assert.Equal({"Structure in Job Samples", "Structure in Job Samples", "Structure in Job Samples"}, Titles())
-                   Assert.Equal("&Modify Structure", f.cmdModifyStr.Text)
                    Assert.Equal("&Save Structure", f.cmdSaveStr.Text)
                    Assert.Equal(NotDesigned, Designed)
                    Assert.False(File.Exists(WorkingDir & "Samples.JOB.xml"))
@@ -248,24 +252,23 @@ Public Class StructureWindowTests
                    ' SCI out of range: the material default (100).
                    UI.Answers.Enqueue("150") : ClickBox(f, "SCIB")
                    Assert.Equal(100.0!, SCIB)
+                   ' With SCI 100, %CDFU from 0 to 100, else 100.
+                   UI.Answers.Enqueue("150") : ClickBox(f, "PcntCDFU")
+                   Assert.Equal(100.0!, LifeExistPCC)
+                   UI.Answers.Enqueue("40") : ClickBox(f, "PcntCDFU")
+                   Assert.Equal(40.0!, LifeExistPCC)
                    ' SCI below 100: %CDFU is 100 and cannot be set.
                    UI.Answers.Enqueue("60") : ClickBox(f, "SCIB")
                    Assert.Equal({60.0!, 100.0!}, {SCIB, LifeExistPCC})
                    ClickBox(f, "PcntCDFU")
-                   Assert.Equal(100.0!, LifeExistPCC)
-                   ' With SCI 100, %CDFU from 0 to 100, else 100.
-                   UI.Answers.Enqueue("100") : ClickBox(f, "SCIB")
-                   UI.Answers.Enqueue("40") : ClickBox(f, "PcntCDFU")
-                   Assert.Equal(40.0!, LifeExistPCC)
-                   UI.Answers.Enqueue("150") : ClickBox(f, "PcntCDFU")
                    Assert.Equal(100.0!, LifeExistPCC)
                    ' A variable modulus in its range, else the material default.
                    UI.Answers.Enqueue("300000") : ClickLayer(f, 3, "mod")
                    Assert.Equal(300000.0!, Modulus(3))
                    UI.Answers.Enqueue("900000") : ClickLayer(f, 3, "mod")
                    Assert.Equal(DefaultModulus(7), Modulus(3))
-                   Assert.Equal({"Changing Existing SCI", "Changing Existing SCI", "Changing Existing SCI", "Changing Percent CDFU", _
-                                 "Changing Existing SCI", "Setting Percent CDFU", "Setting Percent CDFU", "Changing Percent CDFU", _
+                   Assert.Equal({"Changing Existing SCI", "Changing Existing SCI", "Setting Percent CDFU", "Changing Percent CDFU", _
+                                 "Setting Percent CDFU", "Changing Existing SCI", "Changing Percent CDFU", _
                                  "St (Rigid) Layer Modulus", "St (Rigid) Layer Modulus", "Incorrect Data Entry"}, Titles())
                End Sub)
     End Sub
@@ -342,6 +345,7 @@ Public Class StructureWindowTests
         Dim f As frmStructure = OpenStructure("LayersJob", "RigidNew")
         UI.Run(Sub()
                    f.cmdModifyStr.PerformClick()
+                   DialogCut = False
                    ' Add duplicates the chosen layer under itself.
                    AddDelete(f, 2, AddOrDelete(0))
                    Assert.Equal(5S, NPLayers)
@@ -363,6 +367,7 @@ Public Class StructureWindowTests
                    Assert.Equal(3S, NPLayers)
                    Assert.False(f.txtSelectLayer.Visible)
                    Assert.True(f.cmdModifyStr.Enabled And f.cmdAddDelete.Enabled)
+                   Assert.False(DialogCut)
                End Sub)
     End Sub
 
