@@ -192,8 +192,7 @@ Friend Class dlgAddDelete
 
         ' Moves the dialog right by Width/1.3, e.g. a 260-pixel-wide dialog moves 200 pixels.
         Me.Left = Me.Left + (Me.Width) / 1.3
-        ' Under Mono the client area comes out shorter than designed: it is made to reach below OK again.
-        Me.ClientSize = New Size(Me.ClientSize.Width, 2 * (cmdOK.Bottom + 3) - Me.ClientSize.Height) ' OK, anchored to no edge, moves down half as much
+        Me.ClientSize = New Size(Me.ClientSize.Width, 2 * (cmdOK.Bottom + 3) - Me.ClientSize.Height) ' under Mono it comes out shorter than designed, OK cut off; OK, anchored to no edge, moves down half as much
     End Sub
 
     Private Sub dlgAddDelete_Closed(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed

@@ -98,8 +98,7 @@ Friend Class dlgLayerType
         Dim I As Short
         ' Shifts right by width/1.3, e.g. width 260 moves 200 pixels.
         Me.Left = CInt(Me.Left + Me.Width / 1.3)
-        ' Under Mono the client area comes out shorter than designed: it is made to reach below OK again.
-        Me.ClientSize = New Size(Me.ClientSize.Width, cmdOK.Bottom + 8)
+        Me.ClientSize = New Size(Me.ClientSize.Width, cmdOK.Bottom + 8) ' under Mono it comes out shorter than designed, OK cut off
 
         For I = 0 To 19
             optLayerType(I).Text = LayerTypeList(I)
