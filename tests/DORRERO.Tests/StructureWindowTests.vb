@@ -21,7 +21,11 @@ Public Class StructureWindowTests
                    Next
                    frmStructure.DefInstance = Nothing
                End Sub)
+        If Folder IsNot Nothing AndAlso Directory.Exists(Folder) Then Directory.Delete(Folder, True)
     End Sub
+
+    ''' <summary>The working folder made by OpenStructure.</summary>
+    Private Shared Folder As String
 
     ''' <summary>Starts the program, writes job Job with the Samples sections (changed first by
     ''' Fixture, when given), selects section Sect and opens the Structure window. Job "Samples" is
@@ -36,8 +40,9 @@ Public Class StructureWindowTests
                    InitLayers()
                    InitACLib()
                    ' A working folder of this test's own, listed again by the start-up window.
-                   WorkingDir = Path.Combine(Path.GetTempPath(), "dorrero-" & Guid.NewGuid().ToString("N")) & "\"
-                   Directory.CreateDirectory(WorkingDir)
+                   Folder = Path.Combine(Path.GetTempPath(), "dorrero-" & Guid.NewGuid().ToString("N"))
+                   Directory.CreateDirectory(Folder)
+                   WorkingDir = Folder & "\"
                    File.WriteAllText(WorkingDir & "Other.JOB.xml", "<?xml version=""1.0"" encoding=""utf-8""?><JobInfo />")
                    If Job <> "Samples" Then
                        JobName = Job
