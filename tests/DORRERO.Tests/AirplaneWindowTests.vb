@@ -13,18 +13,6 @@ Public Class AirplaneWindowTests
         Return E
     End Function
 
-    ''' <summary>Closes every message box that opens while the window is driven, and counts them.</summary>
-    Private Shared Function CloseMessages(ByVal Count As Integer()) As Timer
-        Dim T As New Timer With {.Interval = 100}
-        AddHandler T.Tick, Sub()
-                               For I As Integer = Application.OpenForms.Count - 1 To 0 Step -1
-                                   If Application.OpenForms(I).Modal Then Application.OpenForms(I).Close() : Count(0) += 1
-                               Next
-                           End Sub
-        T.Start()
-        Return T
-    End Function
-
     <Fact>
     Public Sub AddingAnHGearAddsItsBellyRemovingRemovesBothAndSamplesIsRefused()
         Dim Dir As String = Path.Combine(Path.GetTempPath(), "AirplaneWindowTests" & Guid.NewGuid().ToString("N"))
@@ -36,16 +24,19 @@ Public Class AirplaneWindowTests
         Life = 20 : NAC = 0 : jobNAC(1) = 0
         UnitsOut.pounds = 1 : UnitsOut.poundsFormat = "#,###,##0" : UnitsOut.poundsName = "lbs"
         DEMO.DemoState = False
-        Dim Shown(0) As Integer
-        Dim F As frmLoadFile = frmLoadFile.DefInstance
-        Dim T As Timer = Nothing
+        UI.Shown.Clear()
+        Dim F As frmLoadFile = Nothing
         Try
-            F.Show()
-            Application.DoEvents()
+            UI.Run(Sub()
+                       F = frmLoadFile.DefInstance
+                       F.Show()
+                   End Sub)
             ' The belly gear is not offered alone; the first item is the "H" airplane.
             Assert.Equal(New Object() {"Test H", "Test S"}, F.lstLibrary.Items.Cast(Of Object).ToArray())
-            F.lstLibrary.SelectedIndex = 0
-            F.cmdAdd.PerformClick()
+            UI.Run(Sub()
+                       F.lstLibrary.SelectedIndex = 0
+                       F.cmdAdd.PerformClick()
+                   End Sub)
             Assert.Equal(2, CInt(NAC))
             Assert.Equal({"Test H", "Test H Belly"}, {ACName(1), ACName(2)})
             Assert.Equal(2, CInt(LibIndex(2)))
@@ -55,26 +46,29 @@ Public Class AirplaneWindowTests
             Assert.Equal("Test H Belly", jobACName(1, 2))
             Assert.Equal(2, F.grdDesignAC.Rows.Count)
             Assert.Equal(#11/1/1971#, Designed)
+            Assert.True(File.Exists(WorkingDir & "TestJob.JOB.xml"))
 
             ' Samples is read-only: the refusal message shows and nothing is removed.
-            T = CloseMessages(Shown)
             JobName = "Samples"
-            F.grdDesignAC.CurrentCell = F.grdDesignAC.Rows(1).Cells(0)
-            F.cmdRemove.PerformClick()
-            Assert.Equal(1, Shown(0))
+            UI.Answers.Enqueue(MsgBoxResult.Ok)
+            UI.Run(Sub()
+                       F.grdDesignAC.CurrentCell = F.grdDesignAC.Rows(1).Cells(0)
+                       F.cmdRemove.PerformClick()
+                   End Sub)
+            Assert.Equal(1, UI.Shown.Count)
+            Assert.StartsWith("Airplane in Job Samples", UI.Shown(0))
             Assert.Equal(2, CInt(NAC))
 
             ' Removing the belly removes its main gear too.
             JobName = "TestJob"
-            F.cmdRemove.PerformClick()
+            UI.Run(Sub() F.cmdRemove.PerformClick())
             Assert.Equal(0, CInt(NAC))
             Assert.Equal(0, CInt(jobNAC(1)))
             Assert.Equal(0, F.grdDesignAC.Rows.Count)
-            Assert.Equal(1, Shown(0))
+            Assert.Equal(1, UI.Shown.Count)
         Finally
-            If T IsNot Nothing Then T.Stop()
-            F.Hide()
-            F.Dispose()
+            ' Dispose without Close: the Closed handler would show the structure window.
+            If F IsNot Nothing Then UI.Run(Sub() F.Dispose())
             Directory.Delete(Dir, True)
         End Try
     End Sub
