@@ -105,7 +105,6 @@ Partial Class frmLoadFile
         Me.grdDesignAC.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.grdDesignAC.Size = New System.Drawing.Size(420, 345)
         Me.grdDesignAC.TabIndex = 1
-        Me.ToolTip1.SetToolTip(Me.grdDesignAC, "Double-click a gross weight, departures or growth value to change it.")
         '
         'colName
         '
