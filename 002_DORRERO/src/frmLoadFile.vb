@@ -64,7 +64,6 @@ Friend Class frmLoadFile
         Me.Top = frmStructure.DefInstance.Top
         Me.Text = "DORRERO - Airplanes for Section " & SectName & " in Job " & JobName
         lblDesignAC.Text = "Airplanes in Section " & SectName
-        colGrossWt.HeaderText = "Gross Weight (" & UnitsOut.poundsName & ")"
         ' A belly gear ("HB") is added with its main gear, so it is not offered on its own.
         For LI = 1 To libNAC
             If AC(LI).libGear <> "HB" Then lstLibrary.Items.Add(AC(LI).libACName)
@@ -112,6 +111,7 @@ Friend Class frmLoadFile
     ''' <summary>Fills the grid with airplanes 1..NAC in the output units and selects row SelRow (1-based).</summary>
     Private Sub LoadGrid(ByVal SelRow As Integer)
         Dim IC As Short
+        colGrossWt.HeaderText = "Gross Weight (" & UnitsOut.poundsName & ")"
         grdDesignAC.Rows.Clear()
         For IC = 1 To NAC
             grdDesignAC.Rows.Add(ACName(IC), VB6.Format(GL(IC) * UnitsOut.pounds, UnitsOut.poundsFormat), VB6.Format(RepsAnnual(IC), "#,##0"), VB6.Format(RepsInc(IC) * 100, "0.00"))
@@ -327,7 +327,10 @@ Friend Class frmLoadFile
         Me.Close()
     End Sub
 
-    ''' <summary>dlgOptions' OK closes this window and shows a new one in the new units.</summary>
+    ''' <summary>
+    ''' dlgOptions' OK closes this window and shows a new one in the new units. Where the close of a
+    ''' window under a modal dialog is ignored (Mono), the list is redrawn here in the new units.
+    ''' </summary>
     Private Sub btnOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOptions.Click
         Try
             dlgOptions.ShowDialog()
@@ -338,6 +341,8 @@ Friend Class frmLoadFile
             ErrStr &= Environment.NewLine & Environment.NewLine
             MsgBox(ErrStr)
         End Try
+        If Me.IsDisposed OrElse grdDesignAC.CurrentRow Is Nothing Then Exit Sub
+        LoadGrid(grdDesignAC.CurrentRow.Index + 1)
     End Sub
 
     ''' <summary>
