@@ -264,6 +264,8 @@ Friend Class frmNotes
         Else
             txtNotesNote.Focus()
         End If
+        ' Mono has no keybd_event (user32): the text of the view, notes or report, is put on the clipboard here.
+        Clipboard.SetDataObject(If(cmdSaveXML.Enabled, System.Text.RegularExpressions.Regex.Replace(Replace(Replace(Replace(Info, "</td>", vbTab), "<br>", NL), "</tr>", NL), "<title>.*</title>|<[^>]*>", ""), txtNotesNote.Text)) : Exit Sub
 
         ' Sends Ctrl+A and then Ctrl+C as keystrokes to the control focused above, so select-all
         ' and copy work in either view. DoEvents after each key lets the focused control handle it
@@ -393,9 +395,9 @@ Friend Class frmNotes
         S = ""
 
         If DesignType = 1 Or DesignType = 2 Then
-            ' An OLE Automation date of 0 marks a section that has never been designed. The same
+            ' The date 11/1/1971 marks a section that has never been designed. The same
             ' test is used further down.
-            If Designed <> System.DateTime.FromOADate(0) Then
+            If Designed <> #11/1/1971# Then
                 ' -1 marks an asphalt CDF that was not computed.
                 If CDFAsp = -1 Then
                     S = " Asphalt CDF was not computed."
@@ -440,7 +442,7 @@ Friend Class frmNotes
 
         S = S & "Design Life = " & VB6.Format(Life, "0") & " years.<br>"
 
-        If Designed <> System.DateTime.FromOADate(0) Then
+        If Designed <> #11/1/1971# Then
             S = S & "A design for this section was completed on " & VB6.Format(Designed, "mm/dd/yy") & " at " & VB6.Format(Designed, "hh:mm:ss") & ".<br><br>"
         Else
             S = S & "A design has not been completed for this section.<br><br>"

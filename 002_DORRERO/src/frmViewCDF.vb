@@ -131,33 +131,35 @@ Public Class frmViewCDF
         myMatrix.Translate(PictureBox1.Width / 2, PictureBox1.Height * 0.85)
         myMatrix.Scale(FactX, -FactY)
         graph.Transform = myMatrix
+        ' Pens are scaled by the world transform too (lines 240 px high): the pens that draw in data units get the inverse scale, so that their lines stay 1 pixel wide.
+        drawPenCDF.ScaleTransform(1 / FactX, 1 / FactY) : For I = 0 To 9 : drawPenAC(I) = drawPenAC(I).Clone : drawPenAC(I).ScaleTransform(1 / FactX, 1 / FactY) : Next I
         stringFormat.FormatFlags = StringFormatFlags.DirectionRightToLeft
         ' Converts 5 pixels into data units, so tick lengths stay the same on screen whatever the
         ' CDF scale.
         Dim startDistY As Single = 5 / FactY 'Factor used to convert to pixels
-        graph.DrawLine(Pens.Black, -410, 0, 410, 0) 'X-axis
-        graph.DrawLine(Pens.Black, 0, CSng(-startDistY * 1.35), 0, CSng(1.05)) 'Y-axis
-        graph.DrawLine(Pens.Black, 0, 0, 0, CSng(CDFmax * 1.35)) 'Y-axis
-        graph.DrawLine(Pens.Black, -8, Int1, 8, Int1)
+        graph.DrawLine(drawPenCDF, -410, 0, 410, 0) 'X-axis
+        graph.DrawLine(drawPenCDF, 0, CSng(-startDistY * 1.35), 0, CSng(1.05)) 'Y-axis
+        graph.DrawLine(drawPenCDF, 0, 0, 0, CSng(CDFmax * 1.35)) 'Y-axis
+        graph.DrawLine(drawPenCDF, -8, Int1, 8, Int1)
         If Not frmStartup.chkUnitsConversion.Checked Then
             For I = 1 To 4
-                graph.DrawLine(Pens.Black, I * 100, -startDistY * 2, I * 100, 0)
-                graph.DrawLine(Pens.Black, -I * 100, -startDistY * 2, -I * 100, 0)
+                graph.DrawLine(drawPenCDF, I * 100, -startDistY * 2, I * 100, 0)
+                graph.DrawLine(drawPenCDF, -I * 100, -startDistY * 2, -I * 100, 0)
             Next I
             For I = 1 To 41
-                graph.DrawLine(Pens.Black, I * 10, -startDistY, I * 10, 0)
-                graph.DrawLine(Pens.Black, -I * 10, -startDistY, -I * 10, 0)
+                graph.DrawLine(drawPenCDF, I * 10, -startDistY, I * 10, 0)
+                graph.DrawLine(drawPenCDF, -I * 10, -startDistY, -I * 10, 0)
             Next I
         Else
             ' Data stays in inches, so mm ticks are converted with 25.4 and rounded to whole
             ' inches. Example: 2500 mm gives 98.
             For I = 1 To 4
-                graph.DrawLine(Pens.Black, CInt(I * 2500 / 25.4), -startDistY * 2, CInt(I * 2500 / 25.4), 0)
-                graph.DrawLine(Pens.Black, -CInt(I * 2500 / 25.4), -startDistY * 2, -CInt(I * 2500 / 25.4), 0)
+                graph.DrawLine(drawPenCDF, CInt(I * 2500 / 25.4), -startDistY * 2, CInt(I * 2500 / 25.4), 0)
+                graph.DrawLine(drawPenCDF, -CInt(I * 2500 / 25.4), -startDistY * 2, -CInt(I * 2500 / 25.4), 0)
             Next I
             For I = 1 To 41
-                graph.DrawLine(Pens.Black, CInt(I * 250 / 25.4), -startDistY, CInt(I * 250 / 25.4), 0)
-                graph.DrawLine(Pens.Black, -CInt(I * 250 / 25.4), -startDistY, -CInt(I * 250 / 25.4), 0)
+                graph.DrawLine(drawPenCDF, CInt(I * 250 / 25.4), -startDistY, CInt(I * 250 / 25.4), 0)
+                graph.DrawLine(drawPenCDF, -CInt(I * 250 / 25.4), -startDistY, -CInt(I * 250 / 25.4), 0)
             Next I
         End If
 
@@ -192,6 +194,7 @@ Public Class frmViewCDF
             graph.DrawLine(drawPenCDF, (I - 1) * 10 + 5, CDFdata2(1, I1, I), -((I - 1) * 10 + 5), CDFdata2(1, I1, I))
         Next
         'Clean-up
+        For I = 0 To 9 : drawPenAC(I).ResetTransform() : Next I
         graph.Dispose()
         drawPenCDF.Dispose()
         PrintFont10.Dispose()
