@@ -302,7 +302,7 @@ Public Class frmViewCDF
 
     Private Sub PictureBox1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            Clipboard.SetDataObject(PictureBox1.Image)
+            Clipboard.SetImage(PictureBox1.Image)
         End If
     End Sub
 End Class

@@ -778,7 +778,7 @@ Friend Class frmViewGear
     ''' </summary>
     Private Sub picGear4_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picGear4.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Left Then
-            Clipboard.SetDataObject(picGear4.Image)
+            Clipboard.SetImage(picGear4.Image)
         End If
     End Sub
 
