@@ -1,25 +1,13 @@
 Public Class AirplaneWindowTests
 
-    Private Shared Function LibEntry(ByVal Name As String, ByVal Gear As String) As INITLIBS.ACLibType
-        Dim E As New INITLIBS.ACLibType
-        E.libACName = Name
-        E.libGL = 400000
-        E.libMGpcnt = 0.95
-        E.libCP = 200
-        E.libGear = Gear
-        E.libNTires = 4
-        E.libTX = New Single() {0, -22, 22, -22, 22}
-        E.libTY = New Single() {0, 0, 0, 58, 58}
-        Return E
-    End Function
-
     <Fact>
     Public Sub AddingAnHGearAddsItsBellyRemovingRemovesBothAndSamplesIsRefused()
+        ' The folder, units and job are shared with the windows of the other tests: restored at the end.
+        Dim OldDir = WorkingDir, OldUnits = UnitsOut, OldJob = JobName, OldNSects = NSects, OldISect = ISect
         Dim Dir As String = Path.Combine(Path.GetTempPath(), "AirplaneWindowTests" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Dir)
         WorkingDir = Dir & Path.DirectorySeparatorChar
-        INITLIBS.AC = New INITLIBS.ACLibType() {Nothing, LibEntry("Test H", "H"), LibEntry("Test H Belly", "HB"), LibEntry("Test S", "S")}
-        libNAC = 3
+        If libNAC = 0 Then InitACLib()
         JobName = "TestJob" : NSects = 1 : ISect = 1 : SectName = "S1" : jobSectName(1) = "S1"
         Life = 20 : NAC = 0 : jobNAC(1) = 0
         UnitsOut.pounds = 1 : UnitsOut.poundsFormat = "#,###,##0" : UnitsOut.poundsName = "lbs"
@@ -28,22 +16,23 @@ Public Class AirplaneWindowTests
         Dim F As frmLoadFile = Nothing
         Try
             UI.Run(Sub()
+                       frmLoadFile.DefInstance.Dispose()
                        F = frmLoadFile.DefInstance
                        F.Show()
                    End Sub)
-            ' The belly gear is not offered alone; the first item is the "H" airplane.
-            Assert.Equal(New Object() {"Test H", "Test S"}, F.lstLibrary.Items.Cast(Of Object).ToArray())
+            ' The belly gear is offered only with its wing gears ("H").
+            Assert.DoesNotContain("A340-600 Belly", F.lstLibrary.Items.Cast(Of String))
             UI.Run(Sub()
-                       F.lstLibrary.SelectedIndex = 0
+                       F.lstLibrary.SelectedItem = "A340-600"
                        F.cmdAdd.PerformClick()
                    End Sub)
             Assert.Equal(2, CInt(NAC))
-            Assert.Equal({"Test H", "Test H Belly"}, {ACName(1), ACName(2)})
-            Assert.Equal(2, CInt(LibIndex(2)))
+            Assert.Equal({"A340-600", "A340-600 Belly"}, {ACName(1), ACName(2)})
+            Assert.Equal("A340-600 Belly", AC(LibIndex(2)).libACName)
             Assert.Equal(GL(1), GL(2))
             Assert.Equal(RepsAnnual(1), RepsAnnual(2))
             Assert.Equal(2, CInt(jobNAC(1)))
-            Assert.Equal("Test H Belly", jobACName(1, 2))
+            Assert.Equal("A340-600 Belly", jobACName(1, 2))
             Assert.Equal(2, F.grdDesignAC.Rows.Count)
             Assert.Equal(#11/1/1971#, Designed)
             Assert.True(File.Exists(WorkingDir & "TestJob.JOB.xml"))
@@ -59,7 +48,7 @@ Public Class AirplaneWindowTests
             Assert.StartsWith("Airplane in Job Samples", UI.Shown(0))
             Assert.Equal(2, CInt(NAC))
 
-            ' Removing the belly removes its main gear too.
+            ' Removing the belly removes its wing gears too.
             JobName = "TestJob"
             UI.Run(Sub() F.cmdRemove.PerformClick())
             Assert.Equal(0, CInt(NAC))
@@ -70,6 +59,7 @@ Public Class AirplaneWindowTests
             ' Dispose without Close: the Closed handler would show the structure window.
             If F IsNot Nothing Then UI.Run(Sub() F.Dispose())
             Directory.Delete(Dir, True)
+            WorkingDir = OldDir : UnitsOut = OldUnits : JobName = OldJob : NSects = OldNSects : ISect = OldISect
         End Try
     End Sub
 
