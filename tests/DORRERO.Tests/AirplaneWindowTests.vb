@@ -69,6 +69,7 @@ Public Class AirplaneWindowTests
         Finally
             ' Dispose without Close: the Closed handler would show the structure window.
             If F IsNot Nothing Then UI.Run(Sub() F.Dispose())
+            InitACLib()
             Directory.Delete(Dir, True)
         End Try
     End Sub

@@ -84,8 +84,10 @@ Friend Module UI
             If Not isMsg And (box Is Nothing Or f.AcceptButton Is Nothing) Then Continue For
             Shown.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
             Dim a = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
-            If isMsg Then
-                f.DialogResult = If(a Is Nothing, If(f.AcceptButton IsNot Nothing, f.AcceptButton.DialogResult, DialogResult.OK), CType(CInt(a), DialogResult))
+            If isMsg And a Is Nothing And f.AcceptButton IsNot Nothing Then
+                f.AcceptButton.PerformClick()
+            ElseIf isMsg Then
+                f.DialogResult = If(a Is Nothing, DialogResult.OK, CType(CInt(a), DialogResult))
             ElseIf a Is Nothing Then
                 f.CancelButton.PerformClick()
             Else
