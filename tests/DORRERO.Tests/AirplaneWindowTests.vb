@@ -58,7 +58,6 @@ Public Class AirplaneWindowTests
         Finally
             ' Dispose without Close: the Closed handler would show the structure window.
             If F IsNot Nothing Then UI.Run(Sub() F.Dispose())
-            InitACLib()
             Directory.Delete(Dir, True)
             WorkingDir = OldDir : UnitsOut = OldUnits : JobName = OldJob : NSects = OldNSects : ISect = OldISect
         End Try
