@@ -7,7 +7,7 @@ Public Class AirplaneWindowTests
         Dim Dir As String = Path.Combine(Path.GetTempPath(), "AirplaneWindowTests" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Dir)
         WorkingDir = Dir & Path.DirectorySeparatorChar
-        If libNAC = 0 Then InitACLib()
+        InitACLib() ' the built-in library, whatever an earlier test left in AC()
         JobName = "TestJob" : NSects = 1 : ISect = 1 : SectName = "S1" : jobSectName(1) = "S1"
         Life = 20 : NAC = 0 : jobNAC(1) = 0
         UnitsOut.pounds = 1 : UnitsOut.poundsFormat = "#,###,##0" : UnitsOut.poundsName = "lbs"
