@@ -1,6 +1,14 @@
 ' The rules the rigid and overlay designs rest on: traffic, damage and life over a period, the normal
 ' wander, the coverage-to-pass ratios and the analysis input with a two-gear airplane.
 Public Class RigidAnalysisTests
+    Implements IDisposable
+
+    ''' <summary>The built-in library and layer tables back for the tests that follow.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        InitACLib()
+        InitLayers()
+    End Sub
+
 
     Private Shared Sub Near(ByVal Expected As Double, ByVal Actual As Double, ByVal Tol As Double)
         Assert.True(Math.Abs(Expected - Actual) <= Tol, "expected " & Expected & ", got " & Actual)
