@@ -100,7 +100,7 @@ Partial Friend Class frmStartup
     End Sub
 
     '*************************************************************************************************
-    Public Sub chkUnitsConversion_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkUnitsConversion.CheckStateChanged
+    Public Sub chkUnitsConversion_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkUnitsConversion.CheckStateChanged, chkUnitsConversion.CheckedChanged
         Try
             ' Any non-zero CheckState, Checked or Indeterminate, selects metric.
             If chkUnitsConversion.CheckState Then
