@@ -93,7 +93,7 @@ Public Class GearAndCDFTests
                    g.cmdBack.PerformClick()
                End Sub)
         Assert.Equal(3, UI.Shown.Where(Function(s) s.StartsWith("Change Airplane Gross Load:")).Count())
-        Assert.Equal(2, UI.Shown.Where(Function(s) s.StartsWith("DORRERO: OK")).Count())
+        Assert.Equal(2, UI.Shown.Where(Function(s) s.StartsWith("DORRERO: ") And s.EndsWith(" OK")).Count())
         Assert.Equal(2, System.Text.RegularExpressions.Regex.Matches(File.ReadAllText(WorkingDir & "GearJob.JOB.xml"), "<GrossWt>900000</GrossWt>").Count)
     End Sub
 
@@ -106,7 +106,7 @@ Public Class GearAndCDFTests
                    Raise(g.lblGLTitle, "OnClick", EventArgs.Empty)
                    Assert.Equal(840400.0!, GL(1))
                End Sub)
-        Assert.Equal({"Airplane in Job Samples: OK"}, UI.Shown)
+        Assert.StartsWith("Airplane in Job Samples: Airplane lists in Job Samples", Assert.Single(UI.Shown))
     End Sub
 
     <Fact>

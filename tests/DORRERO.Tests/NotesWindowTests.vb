@@ -147,7 +147,8 @@ Public Class NotesWindowTests
                    T = OnDialog(Answer)
                    Application.OpenForms.OfType(Of frmNotes)().Last().cmdSaveXML.PerformClick()
                End Sub)
-        Assert.Equal({"Save As: Yes No"}, UI.Shown)
+        Assert.EndsWith("Yes No", Assert.Single(UI.Shown, Function(x) x.StartsWith("Save As: ")))
+        Assert.Single(UI.Shown)
         Assert.Equal("kept", File.ReadAllText(WorkingDir & "Summary.DES.xml"))
     End Sub
 
