@@ -12,6 +12,7 @@ Public Class NotesWindowTests
         Directory.CreateDirectory(Dir)
         UI.Run(Sub()
                    WorkingDir = Dir & "\"
+                   InitSamples() ' Samples may be selected already, with another test's job arrays
                    st.lstJobs.SelectedIndex = st.lstJobs.Items.IndexOf("Samples")
                    If Job <> "Samples" Then
                        JobName = Job

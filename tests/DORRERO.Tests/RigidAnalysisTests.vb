@@ -1,5 +1,6 @@
 ' The rules the rigid and overlay designs rest on: traffic, damage and life over a period, the normal
 ' wander, the coverage-to-pass ratios and the analysis input with a two-gear airplane.
+' Each test runs on the UI thread, so that no window's event changes the shared data meanwhile.
 Public Class RigidAnalysisTests
     Implements IDisposable
 
@@ -16,6 +17,7 @@ Public Class RigidAnalysisTests
 
     <Fact>
     Public Sub DREP_CountsDeparturesWithAndWithoutGrowth()
+        UI.Run(Sub()
         RepsAnnual(1) = 1000
         RepsInc(1) = 0
         Near(20000, DREP(0, 20, 1), 0.5)
@@ -29,10 +31,12 @@ Public Class RigidAnalysisTests
         RepsInc(1) = -0.1
         Near(5000, DREP(0, 25, 1), 0.5)
         Near(0, DREP(12, 25, 1), 0.001)
+               End Sub)
     End Sub
 
     <Fact>
     Public Sub DCDF_AndLifeExist_AddDamageOverAPeriod()
+        UI.Run(Sub()
         Dim Callow() As Single = {0, 100000, 20000, 1.0E+30}
         Dim T As Single
         NAC = 3
@@ -59,10 +63,12 @@ Public Class RigidAnalysisTests
         LifeExist(T, 40, Callow)
         Assert.True(T > 30 And T < 60)
         Near(0.6, DCDF(T, 0, Callow), 0.00001)
+               End Sub)
     End Sub
 
     <Fact>
     Public Sub GaussArea_IsTheNormalDistribution()
+        UI.Run(Sub()
         Near(0.682689492, CDF.GaussArea(-30, 30, 30), 0.000001)
         Near(0.475, CDF.GaussArea(0, 1.959964 * 20, 20), 0.000001)
         Near(0.021400234, CDF.GaussArea(2 * 30.435, 3 * 30.435, 30.435), 0.0000005)
@@ -72,6 +78,7 @@ Public Class RigidAnalysisTests
         Near(1, CDF.GaussArea(-1000, 1000, 30), 0.000001)
         Assert.Equal(0.0!, CDF.GaussArea(10, 10, 30))
         Assert.Equal(0.0!, CDF.GaussArea(20, -20, 30))
+               End Sub)
     End Sub
 
     ''' <summary>
@@ -99,6 +106,7 @@ Public Class RigidAnalysisTests
 
     <Fact>
     Public Sub CoverageToPassRigid_DualGear_WanderWidthAndTandemRule()
+        UI.Run(Sub()
         Dim k As Short, Sum As Double, W As Double, Expected As Double
         ReDim AC(3)
         ' Duals 34 in apart, 191 in between the inner tires of the two gears: gear centres 112.5 in
@@ -130,10 +138,12 @@ Public Class RigidAnalysisTests
             Near(CtoP(1, k), CtoP(2, k), 0.0000001)
             Near(2 * CtoP(1, k), CtoP(3, k), 0.0000002)
         Next
+               End Sub)
     End Sub
 
     <Fact>
     Public Sub LEDFAA_to_LEAF_Rigid_AddsARowForTheSecondGearOfAWFBFAirplane()
+        UI.Run(Sub()
         Dim AggErr As Boolean, Split As Boolean, k As Short
         ReDim AC(2)
         SetLibAC(1, "B", 2, 34, 191, 0, New Single() {0, -17, 17}, New Single() {0, 0, 0})
@@ -190,6 +200,7 @@ Public Class RigidAnalysisTests
         Assert.Equal(9.0, LEAStrActiveX.EvalDepth)
         Assert.Equal(1, LEAStrActiveX.EvalLayer)
         Assert.Equal(650.0!, julRCon)
+               End Sub)
     End Sub
 
 End Class

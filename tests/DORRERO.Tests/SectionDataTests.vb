@@ -2,6 +2,7 @@ Imports System.Reflection
 
 ' Section data, job and notes files: the procedures the start-up window's jobs rest on, called as the
 ' program calls them. Each test works in its own temporary working folder.
+' Each test runs on the UI thread, so that no window's event changes the shared data meanwhile.
 Public Class SectionDataTests
     Implements IDisposable
 
@@ -53,6 +54,7 @@ Public Class SectionDataTests
 
     <Fact>
     Public Sub JobFileKeepsEverySectionFieldAndNewJobHasNoSections()
+        UI.Run(Sub()
         JobName = "RoundTrip"
         ' New Job writes an empty JobInfo.
         File.WriteAllText(WorkingDir & JobName & ".JOB.xml", "<?xml version=""1.0"" encoding=""utf-8""?><JobInfo />")
@@ -89,10 +91,12 @@ Public Class SectionDataTests
         Assert.Equal("CURRENT", SectName)
         Assert.Equal(7.5!, Thick(1))
         Assert.Equal("DC-9-51", ACName(1))
+               End Sub)
     End Sub
 
     <Fact>
     Public Sub SamplesIsNeverWritten()
+        UI.Run(Sub()
         JobName = "Samples"
         NSects = 1
         SetSection(1, "SAMPLE1", New Short() {1, 6, 2})
@@ -100,10 +104,12 @@ Public Class SectionDataTests
         WriteJobFileXML()
         WriteNotesFile("Edited notes.", 0)
         Assert.Empty(Directory.GetFiles(Dir))
+               End Sub)
     End Sub
 
     <Fact>
     Public Sub NotesStayAlignedWithSectionsThroughInsertReplaceAndDelete()
+        UI.Run(Sub()
         JobName = "NotesJob"
         NSects = 0
         ' The current section that Dup. Section and Copy Section duplicate.
@@ -153,10 +159,12 @@ Public Class SectionDataTests
             ReadSectNotes()
             Assert.Equal(Expected(jobSectName(ISect)), NotesString)
         Next
+               End Sub)
     End Sub
 
     <Fact>
     Public Sub DesignTypeFollowsTheLayerPattern()
+        UI.Run(Sub()
         InitLayers()
         ' Layer codes from the top (subgrade 2 last) and the design type the pattern gives.
         Dim Cases As New List(Of Tuple(Of Short(), Short)) From {
@@ -180,10 +188,12 @@ Public Class SectionDataTests
             Assert.Equal(Cases(ISect - 1).Item2, DesignType)
             Assert.Equal(DesignType >= 11 And DesignType <= 13, OverlayRigOnRig)
         Next
+               End Sub)
     End Sub
 
     <Fact>
     Public Sub LegacyJobFileIsConvertedAtStart()
+        UI.Run(Sub()
         File.WriteAllLines(Path.Combine(Dir, "OLDJOB.JOB"), New String() {
             "2",
             """TAXI-A""", "1971-11-01 00:00:00", "0", "100", "100", "3",
@@ -207,6 +217,7 @@ Public Class SectionDataTests
         Assert.Equal(2S, NSects)
         Assert.Equal("TAXI-A|" & #11/1/1971#.Ticks & "|0|100|100|20|3|1|1|5|200000|0|6|12|75000|0|2|0|15000|0|DC-9-51|122000|1500.5|0.02|0|0|0|0|0|0", Dump(1))
         Assert.Equal("RWY|" & #8/7/2008 10:30:15 AM#.Ticks & "|-1|80|60|15|3|0|5|14|4000000|700|7|6|300000|0|2|0|26500|0", Dump(2))
+               End Sub)
     End Sub
 
 End Class
