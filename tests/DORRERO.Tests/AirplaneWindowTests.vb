@@ -1,81 +1,65 @@
 Public Class AirplaneWindowTests
 
-    Private Shared Function LibEntry(ByVal Name As String, ByVal Gear As String) As INITLIBS.ACLibType
-        Dim E As New INITLIBS.ACLibType
-        E.libACName = Name
-        E.libGL = 400000
-        E.libMGpcnt = 0.95
-        E.libCP = 200
-        E.libGear = Gear
-        E.libNTires = 4
-        E.libTX = New Single() {0, -22, 22, -22, 22}
-        E.libTY = New Single() {0, 0, 0, 58, 58}
-        Return E
-    End Function
-
-    ''' <summary>Closes every message box that opens while the window is driven, and counts them.</summary>
-    Private Shared Function CloseMessages(ByVal Count As Integer()) As Timer
-        Dim T As New Timer With {.Interval = 100}
-        AddHandler T.Tick, Sub()
-                               For I As Integer = Application.OpenForms.Count - 1 To 0 Step -1
-                                   If Application.OpenForms(I).Modal Then Application.OpenForms(I).Close() : Count(0) += 1
-                               Next
-                           End Sub
-        T.Start()
-        Return T
-    End Function
-
     <Fact>
     Public Sub AddingAnHGearAddsItsBellyRemovingRemovesBothAndSamplesIsRefused()
+        ' The folder, units and job are shared with the windows of the other tests: restored at the end.
+        Dim OldDir = WorkingDir, OldUnits = UnitsOut, OldJob = JobName, OldNSects = NSects, OldISect = ISect
         Dim Dir As String = Path.Combine(Path.GetTempPath(), "AirplaneWindowTests" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(Dir)
         WorkingDir = Dir & Path.DirectorySeparatorChar
-        INITLIBS.AC = New INITLIBS.ACLibType() {Nothing, LibEntry("Test H", "H"), LibEntry("Test H Belly", "HB"), LibEntry("Test S", "S")}
-        libNAC = 3
+        InitACLib() ' the built-in library, whatever an earlier test left in AC()
         JobName = "TestJob" : NSects = 1 : ISect = 1 : SectName = "S1" : jobSectName(1) = "S1"
         Life = 20 : NAC = 0 : jobNAC(1) = 0
         UnitsOut.pounds = 1 : UnitsOut.poundsFormat = "#,###,##0" : UnitsOut.poundsName = "lbs"
         DEMO.DemoState = False
-        Dim Shown(0) As Integer
-        Dim F As frmLoadFile = frmLoadFile.DefInstance
-        Dim T As Timer = Nothing
+        UI.Shown.Clear()
+        Dim F As frmLoadFile = Nothing
         Try
-            F.Show()
-            Application.DoEvents()
-            ' The belly gear is not offered alone; the first item is the "H" airplane.
-            Assert.Equal(New Object() {"Test H", "Test S"}, F.lstLibrary.Items.Cast(Of Object).ToArray())
-            F.lstLibrary.SelectedIndex = 0
-            F.cmdAdd.PerformClick()
+            UI.Run(Sub()
+                       frmLoadFile.DefInstance.Dispose()
+                       F = frmLoadFile.DefInstance
+                       F.Show()
+                   End Sub)
+            ' The belly gear is offered only with its wing gears ("H").
+            Assert.DoesNotContain("A340-600 Belly", F.lstLibrary.Items.Cast(Of String))
+            UI.Run(Sub()
+                       F.lstLibrary.SelectedItem = "A340-600"
+                       F.cmdAdd.PerformClick()
+                   End Sub)
             Assert.Equal(2, CInt(NAC))
-            Assert.Equal({"Test H", "Test H Belly"}, {ACName(1), ACName(2)})
-            Assert.Equal(2, CInt(LibIndex(2)))
+            Assert.Equal({"A340-600", "A340-600 Belly"}, {ACName(1), ACName(2)})
+            Assert.Equal("A340-600 Belly", AC(LibIndex(2)).libACName)
             Assert.Equal(GL(1), GL(2))
             Assert.Equal(RepsAnnual(1), RepsAnnual(2))
             Assert.Equal(2, CInt(jobNAC(1)))
-            Assert.Equal("Test H Belly", jobACName(1, 2))
+            Assert.Equal("A340-600 Belly", jobACName(1, 2))
             Assert.Equal(2, F.grdDesignAC.Rows.Count)
             Assert.Equal(#11/1/1971#, Designed)
+            Assert.True(File.Exists(WorkingDir & "TestJob.JOB.xml"))
 
             ' Samples is read-only: the refusal message shows and nothing is removed.
-            T = CloseMessages(Shown)
             JobName = "Samples"
-            F.grdDesignAC.CurrentCell = F.grdDesignAC.Rows(1).Cells(0)
-            F.cmdRemove.PerformClick()
-            Assert.Equal(1, Shown(0))
+            UI.Answers.Enqueue(MsgBoxResult.Ok)
+            UI.Run(Sub()
+                       F.grdDesignAC.CurrentCell = F.grdDesignAC.Rows(1).Cells(0)
+                       F.cmdRemove.PerformClick()
+                   End Sub)
+            Assert.Equal(1, UI.Shown.Count)
+            Assert.StartsWith("Airplane in Job Samples", UI.Shown(0))
             Assert.Equal(2, CInt(NAC))
 
-            ' Removing the belly removes its main gear too.
+            ' Removing the belly removes its wing gears too.
             JobName = "TestJob"
-            F.cmdRemove.PerformClick()
+            UI.Run(Sub() F.cmdRemove.PerformClick())
             Assert.Equal(0, CInt(NAC))
             Assert.Equal(0, CInt(jobNAC(1)))
             Assert.Equal(0, F.grdDesignAC.Rows.Count)
-            Assert.Equal(1, Shown(0))
+            Assert.Equal(1, UI.Shown.Count)
         Finally
-            If T IsNot Nothing Then T.Stop()
-            F.Hide()
-            F.Dispose()
+            ' Dispose without Close: the Closed handler would show the structure window.
+            If F IsNot Nothing Then UI.Run(Sub() F.Dispose())
             Directory.Delete(Dir, True)
+            WorkingDir = OldDir : UnitsOut = OldUnits : JobName = OldJob : NSects = OldNSects : ISect = OldISect
         End Try
     End Sub
 
