@@ -27,23 +27,29 @@ Partial Module FEDFAA1
             GL(k) = jobGL(ISect, k)
             RepsAnnual(k) = jobRepsAnnual(ISect, k)
             RepsInc(k) = jobRepsInc(ISect, k)
-            LibIndex(k) = LibraryIndex(ACName(k))
-            MGpcnt(k) = 0 : WT(k) = 0 : TW(k) = 0
-            If LibIndex(k) > 0 Then
-                With AC(LibIndex(k))
-                    MGpcnt(k) = .libMGpcnt
-                    ' Tire imprint of the library contact area (load per tire / tire pressure, in^2) as the
-                    ' textbook equivalent shape: length L with area 0.5227 L^2, width 0.6 L (inches).
-                    TW(k) = Math.Sqrt(.libGL * .libMGpcnt / .libNTires / .libCP / 0.5227)
-                    WT(k) = 0.6 * TW(k)
-                End With
-            End If
+            SetLibraryData(k)
         Next k
         SetDesignType()
     End Sub
 
+    ''' <summary>The library data of section airplane k, from its name: LibIndex, MGpcnt and the tire width WT
+    ''' and length TW that frmViewGear draws.</summary>
+    Friend Sub SetLibraryData(ByVal k As Short)
+        LibIndex(k) = LibraryIndex(ACName(k))
+        MGpcnt(k) = 0 : WT(k) = 0 : TW(k) = 0
+        If LibIndex(k) > 0 Then
+            With AC(LibIndex(k))
+                MGpcnt(k) = .libMGpcnt
+                ' Tire imprint of the library contact area (load per tire / tire pressure, in^2) as the
+                ' textbook equivalent shape: length L with area 0.5227 L^2, width 0.6 L (inches).
+                TW(k) = Math.Sqrt(.libGL * .libMGpcnt / .libNTires / .libCP / 0.5227)
+                WT(k) = 0.6 * TW(k)
+            End With
+        End If
+    End Sub
+
     ''' <summary>Index of the airplane Name in the library INITLIBS.AC (1-based), or 0 when it is not there.</summary>
-    Private Function LibraryIndex(ByVal Name As String) As Short
+    Friend Function LibraryIndex(ByVal Name As String) As Short
         Dim i As Short
         For i = 1 To libNAC
             If AC(i).libACName = Name Then Return i

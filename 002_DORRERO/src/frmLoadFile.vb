@@ -147,14 +147,6 @@ Friend Class frmLoadFile
         End If
     End Function
 
-    ''' <summary>Index in AC() of the library airplane Name, or 0.</summary>
-    Private Function LibIndexOf(ByVal Name As String) As Short
-        Dim LI As Short
-        For LI = 1 To libNAC
-            If AC(LI).libACName = Name Then Return LI
-        Next LI
-    End Function
-
     ''' <summary>
     ''' The other half of a split gear: "H" is followed by "&lt;name&gt; Belly" ("HB"), as
     ''' frmViewGear.FindOtherGear pairs them. Returns 0 when there is none.
@@ -167,24 +159,14 @@ Friend Class frmLoadFile
         End If
     End Function
 
-    ''' <summary>
-    ''' Appends library airplane LI with gross load GrLoad: sets the library data of the row
-    ''' (LibIndex, MGpcnt and the tire width WT and length TW drawn by frmViewGear). The tire
-    ''' contact area is the library load per tire over the library tire pressure, taken as an
-    ''' ellipse-like print of area 0.5227 L^2 and width 0.6 L (the textbook equivalent contact area).
-    ''' </summary>
+    ''' <summary>Appends library airplane LI with gross load GrLoad and the library data of the row.</summary>
     Private Sub AddAC(ByVal LI As Short, ByVal GrLoad As Single, ByVal Departures As Single, ByVal Growth As Single)
-        Dim Area As Single
         NAC = NAC + 1
         ACName(NAC) = AC(LI).libACName
         GL(NAC) = GrLoad
         RepsAnnual(NAC) = Departures
         RepsInc(NAC) = Growth
-        LibIndex(NAC) = LI
-        MGpcnt(NAC) = AC(LI).libMGpcnt
-        Area = AC(LI).libGL * AC(LI).libMGpcnt / AC(LI).libNTires / AC(LI).libCP
-        TW(NAC) = Math.Sqrt(Area / 0.5227)
-        WT(NAC) = 0.6 * TW(NAC)
+        SetLibraryData(NAC)
     End Sub
 
     Private Sub RemoveAC(ByVal IC As Short)
@@ -210,9 +192,9 @@ Friend Class frmLoadFile
         Dim LI, LB, NAdd As Short
         If SamplesRefused() Then Exit Sub
         If lstLibrary.SelectedIndex < 0 Then Exit Sub
-        LI = LibIndexOf(VB6.GetItemString(lstLibrary, lstLibrary.SelectedIndex))
+        LI = LibraryIndex(VB6.GetItemString(lstLibrary, lstLibrary.SelectedIndex))
         NAdd = 1
-        If AC(LI).libGear = "H" Then LB = LibIndexOf(AC(LI).libACName & " Belly")
+        If AC(LI).libGear = "H" Then LB = LibraryIndex(AC(LI).libACName & " Belly")
         If LB > 0 Then NAdd = 2
         If NAC + NAdd > 60 Then
             S = "A section can have at most 60 airplanes." + NL2
