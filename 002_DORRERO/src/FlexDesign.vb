@@ -105,15 +105,7 @@ Module modDesignFlex
             NStrIterations = NstrIteration
             NstrIteration = NstrIteration + 1
             If NstrIteration > 50 Then Exit Do
-            UpdateCurrentSectData()
-            WESModulus(ResetInput, SubLayers)
-            If ResetInput Then
-                FlexAbort("Error computing aggregate Modulus" & NL & "The design has been aborted", Title)
-                Exit Sub
-            End If
-            FlexResponse(False, CtoP)
-            If DesigningStr = False Or gUserInterrupted Then Exit Sub
-            LeafCDFFlex(False, CtoP, CDFMAXNew, Overflow)
+            If Not FlexAnalyse(Title, CDFMAXNew, Overflow) Then Exit Sub
             CDFPic = CDFMAXNew
 
             If LifeComputation Then
@@ -181,15 +173,7 @@ Module modDesignFlex
                 CDFMAXLast = Math.Log(CDFMAXNew)
                 Err = Thick(ILayer) * 0.01
                 Thick(ILayer) = Thick(ILayer) + Err
-                UpdateCurrentSectData()
-                WESModulus(ResetInput, SubLayers)
-                If ResetInput Then
-                    FlexAbort("Error computing aggregate Modulus" & NL & "The design has been aborted", Title)
-                    Exit Sub
-                End If
-                FlexResponse(False, CtoP)
-                If DesigningStr = False Or gUserInterrupted Then Exit Sub
-                LeafCDFFlex(False, CtoP, CDFMAXNew, Overflow)
+                If Not FlexAnalyse(Title, CDFMAXNew, Overflow) Then Exit Sub
                 ErrLog = Math.Log(CDFMAXNew) - CDFMAXLast
 
                 If Overflow Then
@@ -235,6 +219,22 @@ Module modDesignFlex
             If Not BatchMode And DesigningP209DrawStructure And DesigningStr Then Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, Title)
         End If
     End Sub
+
+    ''' <summary>Analyses the current structure at the design traffic: moduli, responses and the subgrade
+    ''' CDF into CDFMAX. False when the run has ended (aggregate modulus error or interrupt).</summary>
+    Private Function FlexAnalyse(ByVal Title As String, ByRef CDFMAX As Single, ByRef Overflow As Boolean) As Boolean
+        Dim ResetInput As Boolean
+        UpdateCurrentSectData()
+        WESModulus(ResetInput, SubLayers)
+        If ResetInput Then
+            FlexAbort("Error computing aggregate Modulus" & NL & "The design has been aborted", Title)
+            Return False
+        End If
+        FlexResponse(False, CtoP)
+        If DesigningStr = False Or gUserInterrupted Then Return False
+        LeafCDFFlex(False, CtoP, CDFMAX, Overflow)
+        Return True
+    End Function
 
     ''' <summary>Ends the run with the message S (shown unless BatchMode); the caller then does not
     ''' stamp the design.</summary>
