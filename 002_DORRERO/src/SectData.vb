@@ -29,7 +29,17 @@ Partial Module FEDFAA1
             RepsInc(k) = jobRepsInc(ISect, k)
             SetLibraryData(k)
         Next k
+        CopySectResults(ISect, 0)
         SetDesignType()
+    End Sub
+
+    ''' <summary>Copies the per-airplane results of job section FromSect (jobCDFtable, jobCDFacrftMaxtable,
+    ''' jobCtoPtable and their HMA twins) to section ToSect. Row 0 holds the current section's, which a new
+    ''' section made from it takes, as it takes Designed.</summary>
+    Friend Sub CopySectResults(ByVal FromSect As Integer, ByVal ToSect As Integer)
+        For Each Table As Double(,) In {jobCDFtable, jobCDFacrftMaxtable, jobCtoPtable, jobCDFtableAC, jobCDFacrftMaxtableAC, jobCtoPtableAC}
+            Array.Copy(Table, FromSect * Table.GetLength(1), Table, ToSect * Table.GetLength(1), Table.GetLength(1))
+        Next
     End Sub
 
     ''' <summary>The library data of section airplane k, from its name: LibIndex, MGpcnt and the tire width WT

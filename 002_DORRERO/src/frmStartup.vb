@@ -530,6 +530,7 @@ Partial Friend Class frmStartup
                     jobRepsAnnual(j, k) = jobRepsAnnual(i, k)
                     jobRepsInc(j, k) = jobRepsInc(i, k)
                 Next k
+                CopySectResults(i, j)
             Next i
             ' The new slot is filled from the current-section values (Designed, Thick, ACName and
             ' the rest). The new section duplicates whatever section was last loaded into them.
@@ -553,6 +554,7 @@ Partial Friend Class frmStartup
                 jobRepsAnnual(ISect, j) = RepsAnnual(j)
                 jobRepsInc(ISect, j) = RepsInc(j)
             Next j
+            CopySectResults(0, ISect)
         Catch ex As Exception
             Dim message As String = ex.Message
             message &= System.Environment.NewLine & System.Environment.NewLine
@@ -1384,6 +1386,7 @@ SkipItemDelete:
                         jobRepsAnnual(i, k) = jobRepsAnnual(j, k)
                         jobRepsInc(i, k) = jobRepsInc(j, k)
                     Next k
+                    CopySectResults(j, i)
                 Next i
                 S = "NotOldLastSect"
                 ' When the last section is removed, ISect is clamped to the new last one. If it
@@ -1439,6 +1442,7 @@ SkipItemDelete:
                     S = "There are no sections to copy" & NL2
                     S = S & "Please select a job with sections."
                     Ret = MsgBoxDQ(S, 0, "Copying a Section")
+                    ButtonCopy = False
                     Exit Sub
                 End If
 

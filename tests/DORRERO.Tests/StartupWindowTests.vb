@@ -98,12 +98,13 @@ Public Class StartupWindowTests
                End Sub
     End Function
 
-    ''' <summary>The job file's sections: name and layer codes, e.g. "PartBond01: 12 5 7 2".</summary>
-    Friend Shared Function JobSections(ByVal Job As String) As String()
+    ''' <summary>The job file's sections: name and layer codes, e.g. "PartBond01: 12 5 7 2", or the
+    ''' values at the path Values.</summary>
+    Friend Shared Function JobSections(ByVal Job As String, Optional ByVal Values As String = "Layer/Code") As String()
         Dim Doc As New XmlDocument()
         Doc.Load(WorkingDir & Job & ".JOB.xml")
         Return Doc.SelectNodes("/JobInfo/Section").Cast(Of XmlNode).Select(
-            Function(s) s("Name").InnerText & ":" & String.Concat(s.SelectNodes("Layer/Code").Cast(Of XmlNode).Select(Function(c) " " & c.InnerText))).ToArray()
+            Function(s) s("Name").InnerText & ":" & String.Concat(s.SelectNodes(Values).Cast(Of XmlNode).Select(Function(c) " " & c.InnerText))).ToArray()
     End Function
 
     Friend Shared Function Items(ByVal l As ListBox) As String()
@@ -279,15 +280,18 @@ Public Class StartupWindowTests
     Public Sub DupSectionCopiesTheCurrentSectionUnderTheNewName()
         Dim st As frmStartup = Start("Apron:2")
         Dim Suggested As New List(Of String)
-        Dialogs.Enqueue(Name(Nothing, Suggested))
+        Dialogs.Enqueue(Name("ACOnFlex2", Suggested))
         UI.Run(Sub()
+                   jobCDFtable(2, 1) = 2
                    st.lstSects.SelectedIndex = 1
                    st.cmdNewSection.PerformClick()
-                   Assert.Equal("ACOnRigid01" & vbTab & "AC on Rigid", st.lstSects.SelectedItem)
+                   Assert.Equal("ACOnFlex2" & vbTab & "AC on Rigid", st.lstSects.SelectedItem)
                End Sub)
         Assert.Equal({"ACOnRigid01"}, Suggested)
-        Assert.Equal({"ACOnFlex: 10 1 6 8 2", "ACOnRigid: 10 5 7 2", "ACOnRigid01: 10 5 7 2"}, JobSections("Apron"))
-        Assert.Contains("<Notes Section=""ACOnRigid01"">No notes.</Notes>", File.ReadAllText(WorkingDir & "Apron.NTS"))
+        Assert.Equal({"ACOnFlex: 10 1 6 8 2", "ACOnFlex2: 10 5 7 2", "ACOnRigid: 10 5 7 2"}, JobSections("Apron"))
+        ' The new section takes the results of its source, which moves down with its own.
+        Assert.Equal({"ACOnFlex2: 2", "ACOnRigid: 2"}, JobSections("Apron", "Airplane[1]/CDF").Skip(1))
+        Assert.Contains("<Notes Section=""ACOnFlex2"">No notes.</Notes>", File.ReadAllText(WorkingDir & "Apron.NTS"))
     End Sub
 
     <Fact>
@@ -297,6 +301,7 @@ Public Class StartupWindowTests
         UI.Run(Sub()
                    SelectJob(st, "Samples")
                    Dim Height As Integer = st.Frame2.Height
+                   jobCDFtable(6, 1) = 6
                    st.cmdCopySection.PerformClick()
                    Assert.Equal("&End Copy", st.cmdCopySection.Text)
                    Assert.False(st.cmdNewJob.Visible)
@@ -317,6 +322,7 @@ Public Class StartupWindowTests
                End Sub)
         Assert.Equal({"Copying a Section"}, Captions)
         Assert.Equal({"PartBond01: 12 5 7 2"}, JobSections("Apron"))
+        Assert.Equal({"PartBond01: 6"}, JobSections("Apron", "Airplane[1]/CDF"))
     End Sub
 
     <Fact>
@@ -359,17 +365,18 @@ Public Class StartupWindowTests
     Public Sub DeleteSectionAsksWithNoAsTheDefaultThenRemovesTheSectionAndItsNotes()
         Dim st As frmStartup = Start("Apron:2")
         UI.Run(Sub()
-                   st.lstSects.SelectedIndex = 1
+                   jobCDFtable(2, 1) = 2
+                   st.lstSects.SelectedIndex = 0
                    st.cmdDeleteSect.PerformClick()
                    Assert.Equal(2, st.lstSects.Items.Count)
                    UI.Answers.Enqueue(MsgBoxResult.Yes)
                    st.cmdDeleteSect.PerformClick()
-                   Assert.Equal({"ACOnFlex" & vbTab & "AC on Flexible"}, Items(st.lstSects))
+                   Assert.Equal({"ACOnRigid" & vbTab & "AC on Rigid"}, Items(st.lstSects))
                    Assert.Equal(0, st.lstSects.SelectedIndex)
                End Sub)
-        Assert.StartsWith("Deleting a Section: Deleting section ACOnRigid in job Apron.", UI.Shown(0))
-        Assert.Equal({"ACOnFlex: 10 1 6 8 2"}, JobSections("Apron"))
-        Assert.DoesNotContain("ACOnRigid", File.ReadAllText(WorkingDir & "Apron.NTS"))
+        Assert.StartsWith("Deleting a Section: Deleting section ACOnFlex in job Apron.", UI.Shown(0))
+        Assert.Equal({"ACOnRigid: 2"}, JobSections("Apron", "Airplane[1]/CDF"))
+        Assert.DoesNotContain("ACOnFlex", File.ReadAllText(WorkingDir & "Apron.NTS"))
     End Sub
 
     <Fact>
@@ -452,6 +459,7 @@ Public Class StartupWindowTests
                    SelectJob(st, "Empty")
                    st.cmdNewSection.PerformClick()
                    st.cmdCopySection.PerformClick()
+                   Assert.False(CBool(GetType(frmStartup).GetField("ButtonCopy", Flags).GetValue(st)))
                    st.cmdDeleteSect.PerformClick()
                    st.cmdStructure.PerformClick()
                    st.cmdNotes.PerformClick()
