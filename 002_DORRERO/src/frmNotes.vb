@@ -127,7 +127,7 @@ Friend Class frmNotes
 
     End Sub
 
-    Private Sub frmNotes_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmNotes_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         Dim YNC As Short
 
@@ -135,7 +135,7 @@ Friend Class frmNotes
         If Not InfoDisplayed Then
             Call QuerySave(YNC)
 
-            If YNC = vbCancel Then Exit Sub
+            If YNC = vbCancel Then eventArgs.Cancel = True : Exit Sub
         End If
 
         txtNotes.Visible = False

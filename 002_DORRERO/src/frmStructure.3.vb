@@ -179,7 +179,6 @@ Partial Friend Class frmStructure
                 If DemoState = False Then GoTo BypassDemo2
                 Delay()
                 PushButton(cmdAddDelete)
-                cmdAddDelete_Click(eventSender, eventArgs)
                 Me.Refresh()
                 Delay()
             End If

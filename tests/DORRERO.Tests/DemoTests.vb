@@ -80,4 +80,29 @@ Public Class DemoTests
         Assert.False(DemoState)
     End Sub
 
+    <Fact>
+    Public Sub StructurePartAddsOneLayerAtItsAddDeleteStep()
+        Dim st As frmStartup = StartupWindowTests.Start("Apron:3")
+        Dim Layers As New Dictionary(Of String, Integer)
+        StartupWindowTests.Dialogs.Enqueue(StartPart(Function(d) d.cmdStructure))
+        ' Each demonstration box notes the layer count and goes on, up to "Leaving the Modify Mode";
+        ' the layer type and Add/Delete dialogs are answered by the demonstration itself.
+        For i = 1 To 20
+            StartupWindowTests.Dialogs.Enqueue(Sub(f)
+                                                   Dim d = TryCast(f, dlgDemo)
+                                                   If d Is Nothing Then Return
+                                                   Layers(f.Text) = NPLayers
+                                                   If f.Text = "Leaving the Modify Mode" Then d.cmdCancel.PerformClick() Else d.cmdOK.PerformClick()
+                                               End Sub)
+        Next
+        ' Delay 0; the aggregate modulus note; No to saving the abandoned structure.
+        For Each a In {"0", CObj(MsgBoxResult.OK), MsgBoxResult.No}
+            UI.Answers.Enqueue(a)
+        Next
+        UI.Run(Sub() st.cmdDemo.PerformClick())
+        UI.WaitFor(Function() Layers.ContainsKey("Leaving the Modify Mode") AndAlso st.Visible)
+        Assert.Equal(Layers("Adding or Deleting a Layer") + 1, Layers("Leaving the Modify Mode"))
+        Assert.DoesNotContain(UI.Shown, Function(x) x.StartsWith("Too Many Layers"))
+    End Sub
+
 End Class

@@ -72,6 +72,11 @@ Public Class NotesWindowTests
                    n.cmdBack.PerformClick()
                    Assert.False(n.IsDisposed)
                    Assert.Equal("Joints resealed in 2019.", Box.Text)
+                   ' Closed by its title bar, then Cancel: the same.
+                   UI.Answers.Enqueue(MsgBoxResult.Cancel)
+                   n.Close()
+                   Assert.False(n.IsDisposed)
+                   Assert.Equal("Joints resealed in 2019.", Box.Text)
 
                    ' Back, then Yes: the notes of the section are written and the start-up window returns.
                    UI.Answers.Enqueue(MsgBoxResult.Yes)
@@ -82,7 +87,7 @@ Public Class NotesWindowTests
                    ReadSectNotes()
                    Assert.Equal("Joints resealed in 2019.", NotesString)
                End Sub)
-        Assert.Equal(3, UI.Shown.Where(Function(s) s.StartsWith("Saving Notes:")).Count())
+        Assert.Equal(4, UI.Shown.Where(Function(s) s.StartsWith("Saving Notes:")).Count())
     End Sub
 
     <Fact>
