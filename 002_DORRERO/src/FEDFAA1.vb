@@ -167,8 +167,8 @@ Partial Module FEDFAA1
     Public LifeError As Single
     Public Nsection As Short
     Public CrackGrowthRate As Single
-    Public DefaultCDFExitError As Single = 0.01
-    Public DefaultCrackRatePropagation As Single = 0.1
+    Public DefaultCDFExitError As Single = 0.005
+    Public DefaultCrackRatePropagation As Single = 1
     Public DefaultNSection As Short = 16
     Public NoACCDF As Boolean
     Public AlternateSG As Boolean

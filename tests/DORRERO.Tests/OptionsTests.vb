@@ -74,7 +74,7 @@ Public Class OptionsTests
                    End Sub)
             Dim Said = UI.Shown.Where(Function(s) Not s.Contains("Click Cancel at any time")).ToArray()
             Assert.Equal(3, Said.Length)
-            Assert.StartsWith("Changing CDF Tolerance: CDF tolerance cannot be greater than 0.05." & NL2 & "CDF tolerance has been set to the" & NL & "default value of 0.010.", Said(0))
+            Assert.StartsWith("Changing CDF Tolerance: CDF tolerance cannot be greater than 0.05." & NL2 & "CDF tolerance has been set to the" & NL & "default value of 0.005.", Said(0))
             Assert.StartsWith("Changing Life Tolerance: Life tolerance cannot be smaller than 0.02." & NL2 & "Life tolerance has been set to the" & NL & "default value of 0.40.", Said(1))
             Assert.StartsWith("Changing NSection Parameter: NSection parameter cannot be greater than 32." & NL2 & "NSection parameter has been set to the" & NL & "default value of 16.", Said(2))
         Finally
@@ -108,6 +108,7 @@ Public Class OptionsTests
                        Assert.Equal({True, False, True, False, True}, {NoACCDF, AlternateSG, DesigningP209, BatchMode, NoOutFiles})
                        Assert.Equal({True, False, True, False, True}, Boxes.Take(5).Select(Function(b) b.Checked).ToArray())
                        Assert.Equal({DefaultCDFExitError, 0.4F, DefaultNSection, DefaultCrackRatePropagation}, {CDFExitErr, LifeError, CSng(Nsection), CrackGrowthRate})
+                       Assert.Equal({"0.005", "16", "1"}, {d.labelCDFExitError.Text, d.labelNSection.Text, d.labelCrackRatePropagation.Text}) ' the designer's texts
                        Assert.True(EnglishUnits)
                        Assert.True(d.rbEnglish.Checked)
                        Assert.False(st.chkUnitsConversion.Checked)
