@@ -167,10 +167,13 @@ Partial Module INITLIBS
         AddSampleSect("Unbonded", 80, 100, New Short() {11, 5, 7, 2}, New Single() {10, 12, 6, 0}, New Single() {4000000, 4000000, 250000, 15000}, New String() {"IL86", "IL86 Belly", "B747-400", "B777-300ER"}, New Single() {1000, 1000, 1000, 1000})
     End Sub
 
-    ''' <summary>Adds one Samples section. PCC-type layers (codes 5, 11, 12, 13) get R = DefaultRCON.</summary>
+    ''' <summary>Adds one Samples section, with no results. PCC-type layers (codes 5, 11, 12, 13) get R = DefaultRCON.</summary>
     Private Sub AddSampleSect(ByVal Name As String, ByVal SCI As Single, ByVal CDFU As Single, ByVal LC() As Short, ByVal Th() As Single, ByVal E() As Single, ByVal ACs() As String, ByVal Deps() As Single)
         Dim k, a, i As Short
         NSects = NSects + 1
+        For Each Table As Double(,) In {jobCDFtable, jobCDFacrftMaxtable, jobCtoPtable, jobCDFtableAC, jobCDFacrftMaxtableAC, jobCtoPtableAC}
+            Array.Clear(Table, NSects * Table.GetLength(1), Table.GetLength(1))
+        Next
         jobSectName(NSects) = Name
         jobDesigned(NSects) = #11/1/1971#
         jobCDFAsp(NSects) = 0

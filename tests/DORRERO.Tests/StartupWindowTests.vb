@@ -309,8 +309,9 @@ Public Class StartupWindowTests
                    st.lstSects.SelectedIndex = 5
                    Assert.False(st.lstSects.Enabled)
                    SelectJob(st, "Apron")
-                   ' Back on the source job, ready for the next section.
+                   ' Back on the source job, ready for the next section, and without Apron's results.
                    Assert.Equal("Samples", st.lstJobs.SelectedItem)
+                   Assert.Equal(0.0, jobCDFtable(1, 1))
                    Assert.Equal(11, st.lstSects.Items.Count)
                    Assert.True(st.lstSects.Enabled)
                    Assert.False(st.lstJobs.Enabled)
