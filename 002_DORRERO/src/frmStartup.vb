@@ -855,6 +855,7 @@ Skip2:
     End Sub
     '*************************************************************************************************
     Private Sub lstSects_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstSects.MouseDown
+        If NSects = 0 Then Exit Sub
         Dim OldISect As Integer = ISect
         DraggingSect = False
         DraggingSectSetup = False

@@ -458,6 +458,7 @@ Public Class StartupWindowTests
         Dim st As frmStartup = Start("Apron:1", "Empty")
         UI.Run(Sub()
                    SelectJob(st, "Empty")
+                   Raise(st.lstSects, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
                    st.cmdNewSection.PerformClick()
                    st.cmdCopySection.PerformClick()
                    Assert.False(CBool(GetType(frmStartup).GetField("ButtonCopy", Flags).GetValue(st)))
