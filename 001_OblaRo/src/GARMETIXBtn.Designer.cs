@@ -278,6 +278,7 @@ namespace OblaRo
             gr.FillPolygon(light, points);
             shadow.Dispose();
             upper.Dispose();
+            light.Dispose();
         }
 
         void drawBorder(Graphics gr)
@@ -299,11 +300,12 @@ namespace OblaRo
 
             // draw rectangle
             gr.DrawRectangle(Ramppen, 0, 0, Width - 1, Height - 1);
+            Ramppen.Dispose();
         }
         void UndrawBorder(Graphics gr)
         {
             Pen black = new Pen(Color.Black, 1.0f);
-            Pen white = new Pen(Color.Black, 1.0f);
+            Pen white = new Pen(Color.White, 1.0f);
 
             if (MouseIsOver)
             {
@@ -316,6 +318,8 @@ namespace OblaRo
                 gr.DrawRectangle(black, 0, 0, Width - 1, Height - 1);
                 gr.DrawRectangle(black, 3, 3, Width - 7, Height - 7);
             }
+            black.Dispose();
+            white.Dispose();
 
 
 
@@ -354,6 +358,8 @@ namespace OblaRo
 
             // draw
             gr.DrawString(Text, this.Font, brush, rec, sf);
+            brush.Dispose();
+            sf.Dispose();
 
         }
         public string tpText

@@ -35,7 +35,7 @@ Module DEMO
     Public Const QS_KEY As Short = &H1s
     Public Const QS_MOUSEMOVE As Short = &H2s
     Public Const QS_MOUSEBUTTON As Short = &H4s
-    Public Const QS_MOUSE As Boolean = QS_MOUSEMOVE Or QS_MOUSEBUTTON
+    Public Const QS_MOUSE As Short = QS_MOUSEMOVE Or QS_MOUSEBUTTON
     Public Const QS_POSTMESSAGE As Short = &H8s
     Public Const QS_TIMER As Short = &H10s
     Public Const QS_PAINT As Short = &H20s

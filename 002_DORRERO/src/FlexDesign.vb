@@ -126,7 +126,8 @@ Module modDesignFlex
                 Do
                     FlexReps(LifeStr)
                     LeafCDFFlex(False, CtoP, CDFMAXNew, Overflow)
-                    If Overflow Then
+                    ' A CDF that does not move with the years gives the secant no step.
+                    If Overflow Or CDFMAXNew = CDFMAXLast Then
                         S = "Subgrade strains are too low" & NL
                         S = S & "to accurately compute life."
                         If Not BatchMode Then Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Computing Life")

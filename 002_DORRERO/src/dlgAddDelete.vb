@@ -167,6 +167,7 @@ Friend Class dlgAddDelete
 	Private Sub dlgAddDelete_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim G As Graphics = CreateAutoRedrawGraphicsPictureBox(PictureBox1)
         Dim G2 As Graphics = CreateAutoRedrawGraphicsPictureBox(PictureBox2)
+        Dim TextFont As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
 
 
 
@@ -176,7 +177,7 @@ Friend Class dlgAddDelete
         S = S & "selected layer by clicking OK" & NL
         S = S & "when the Add button is selected." & NL
         S = S & "" & NL
-        G.DrawString(S, New Font("Microsoft Sans Serif", 8, FontStyle.Bold), New SolidBrush(Color.Black), 0.0!, 0.0!)
+        G.DrawString(S, TextFont, Brushes.Black, 0.0!, 0.0!)
         G.Dispose()
 
 
@@ -186,8 +187,9 @@ Friend Class dlgAddDelete
         S = NL & "Delete the selected layer by" & NL
         S = S & "clicking OK when the Delete" & NL
         S = S & "button is selected."
-        G2.DrawString(S, New Font("Microsoft Sans Serif", 8, FontStyle.Bold), New SolidBrush(Color.Black), 0.0!, 0.0!)
+        G2.DrawString(S, TextFont, Brushes.Black, 0.0!, 0.0!)
         G2.Dispose()
+        TextFont.Dispose()
 
 
         ' Moves the dialog right by Width/1.3, e.g. a 260-pixel-wide dialog moves 200 pixels.

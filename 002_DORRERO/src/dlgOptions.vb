@@ -111,15 +111,18 @@ Public Class dlgOptions
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim r As System.IO.StreamWriter
         Dim serializer As New XmlSerializer(GetType(clsFEDFAAInit))
+        Dim DORREROOpen As clsFEDFAAInit
         ' This is a relative path opened with FileMode.Open, so it resolves against the current
-        ' directory and throws if the file is absent.
-        Dim filestream As New FileStream("DORRERO1.xml", FileMode.Open)
-        Dim readerSettings As New XmlReaderSettings()
-        ' A DOCTYPE in the settings file is skipped, and no external resource is fetched while
-        ' reading.
-        readerSettings.DtdProcessing = DtdProcessing.Ignore
-        readerSettings.XmlResolver = Nothing
-        Dim DORREROOpen As clsFEDFAAInit = CType(serializer.Deserialize(XmlReader.Create(filestream, readerSettings)), clsFEDFAAInit)
+        ' directory and throws if the file is absent. The stream is closed, also when the file
+        ' cannot be read, before the StreamWriter below reopens the same file for writing.
+        Using filestream As New FileStream("DORRERO1.xml", FileMode.Open)
+            Dim readerSettings As New XmlReaderSettings()
+            ' A DOCTYPE in the settings file is skipped, and no external resource is fetched while
+            ' reading.
+            readerSettings.DtdProcessing = DtdProcessing.Ignore
+            readerSettings.XmlResolver = Nothing
+            DORREROOpen = CType(serializer.Deserialize(XmlReader.Create(filestream, readerSettings)), clsFEDFAAInit)
+        End Using
 
         ' An empty working directory is replaced by the current directory, and that value is
         ' written back below.
@@ -129,9 +132,6 @@ Public Class dlgOptions
             WorkingDir = System.Environment.CurrentDirectory
         End If
         DORREROOpen.EnglishUnits = EnglishUnits
-        ' The stream must be closed before the StreamWriter below reopens the same file for
-        ' writing, or the write fails on a sharing conflict.
-        filestream.Close()
 
         DORREROOpen.WorkingDirectory = WorkingDir
         DORREROOpen.EnglishUnits = EnglishUnits

@@ -275,12 +275,14 @@ Friend Class frmNotes
         System.Windows.Forms.Application.DoEvents()
 
         keybd_event(VK_A, 1&, 0&, 0&)
+        keybd_event(VK_A, 1&, KEYEVENTF_KEYUP, 0&)
 
         System.Windows.Forms.Application.DoEvents()
         keybd_event(VK_CONTROL, 0&, 0&, 0&)
 
         System.Windows.Forms.Application.DoEvents()
         keybd_event(VK_C, 1&, 0&, 0&)
+        keybd_event(VK_C, 1&, KEYEVENTF_KEYUP, 0&)
 
         System.Windows.Forms.Application.DoEvents()
 
@@ -291,7 +293,10 @@ Friend Class frmNotes
     End Sub
 
     Private Sub cmdNotes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNotes.Click
+        Dim YNC As Short
 
+        ' Notes changed in the notes view are offered for saving before they are read again.
+        If Not InfoDisplayed Then Call QuerySave(YNC) : If YNC = vbCancel Then Exit Sub
 
         ' These two Enabled flags also serve as view markers for cmdCopy_Click and cmdPrint_Click.
         cmdSave.Enabled = True

@@ -328,7 +328,7 @@ Partial Friend Class frmStartup
             txtWorkingDir.ReadOnly = True
             txtWorkingDir.BackColor = System.Drawing.Color.White
             ButtonCopy = False
-            HelpProvider1.HelpNamespace = Environment.CurrentDirectory & "\DorreRo.chm"
+            HelpProvider1.HelpNamespace = System.Windows.Forms.Application.StartupPath & "\DorreRo.chm"
             NL = Environment.NewLine
             NL2 = NL & NL
 
@@ -344,17 +344,18 @@ Partial Friend Class frmStartup
             fName = ACDATPath & "DORRERO1.xml"
             If (System.IO.File.Exists(fName)) Then
                 Dim reader As System.Xml.Serialization.XmlSerializer = New System.Xml.Serialization.XmlSerializer(GetType(clsFEDFAAInit))
-                Dim file As System.IO.FileStream = New System.IO.FileStream("DORRERO1.xml", System.IO.FileMode.Open)
-                Dim ini As clsFEDFAAInit = CType(reader.Deserialize(file), clsFEDFAAInit)
-                If ini.WorkingDirectory <> "" Then
-                    WorkingDir = ini.WorkingDirectory & "\"
-                Else
-                    WorkingDir = Environment.CurrentDirectory & "\"
-                End If
-                EnglishUnits = ini.EnglishUnits
-                ' Setting Checked raises CheckStateChanged only when the value actually changes.
-                chkUnitsConversion.Checked = Not EnglishUnits
-                file.Close()
+                Using file As System.IO.FileStream = New System.IO.FileStream("DORRERO1.xml", System.IO.FileMode.Open)
+                    Dim ini As clsFEDFAAInit = CType(reader.Deserialize(file), clsFEDFAAInit)
+                    If ini.WorkingDirectory <> "" Then
+                        WorkingDir = ini.WorkingDirectory
+                        If Strings.Right(WorkingDir, 1) <> "\" Then WorkingDir = WorkingDir & "\"
+                    Else
+                        WorkingDir = Environment.CurrentDirectory & "\"
+                    End If
+                    EnglishUnits = ini.EnglishUnits
+                    ' Setting Checked raises CheckStateChanged only when the value actually changes.
+                    chkUnitsConversion.Checked = Not EnglishUnits
+                End Using
             Else
                 WorkingDir = Environment.CurrentDirectory & "\"
                 EnglishUnits = True
@@ -767,6 +768,8 @@ Skip2:
                         If selIndex Then
                             S = "Cannot copy to this job file."
                             Ret = MsgBoxDQ(S, 0, "File Error")
+                        ElseIf NSects = 100 Then ' the section limit, as for a new section
+                            Ret = MsgBoxDQ("The maximum number of sections in a job is " & Str(CShort(100)) & NL2 & "No action will be taken.", 0, "Copying a Section")
                         Else
                             ' InsertNewSect fills the new slot from the current-section values.
                             ' The job and notes files are written only when no name clash was
@@ -1030,7 +1033,7 @@ Skip2:
                 fb.ShowStatus = True
                 sNewPath = fb.Browse(WorkingDir)
                 ' Cancelling the dialog or choosing the same folder changes nothing.
-                If sNewPath <> WorkingDir And sNewPath <> "" Then
+                If sNewPath & "\" <> WorkingDir And sNewPath <> "" Then
                     txtWorkingDir.Text = sNewPath & "\"
                     WorkingDir = sNewPath & "\"
                     Dim ini As New clsFEDFAAInit()
@@ -1425,8 +1428,8 @@ SkipItemDelete:
         Static NewHeight As Short
 
         Try
-            ' ButtonCopy flips on every click, before the drag and empty-job checks. While it is
-            ' True, lstSects_MouseDown starts no drag.
+            ' ButtonCopy flips on every click; the drag and empty-job checks below set it back. While
+            ' it is True, lstSects_MouseDown starts no drag.
             If ButtonCopy Then
                 ButtonCopy = False
             Else
@@ -1434,6 +1437,7 @@ SkipItemDelete:
             End If
 
             If DraggingSect Then
+                ButtonCopy = CopyingaSect ' the click neither enters nor leaves copy mode
                 ResetDraggingSect()
                 Exit Sub
             End If

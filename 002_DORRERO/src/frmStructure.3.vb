@@ -34,8 +34,7 @@ Partial Friend Class frmStructure
                 Exit Sub
             End If
             ' This needs at least one structure in the list. Setting index 0 on an empty ListBox
-            ' throws, and the Catch below then ends the demonstration with DemoStrucStartFlag
-            ' still True.
+            ' throws, and the Catch below then ends the demonstration.
             lstStrFiles.SelectedIndex = 0
             lstStrFiles.Refresh()
             Delay()
@@ -258,6 +257,7 @@ BypassDemo2:
 
             Dim ErrorMessage As String = ex.Message & Environment.NewLine & Environment.NewLine & ex.StackTrace & Environment.NewLine & Environment.NewLine
             MsgBox(ErrorMessage)
+            DemoStrucStartFlag = False : DemoState = False ' the demonstration ends here
 
         End Try
 

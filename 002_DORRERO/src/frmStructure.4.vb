@@ -47,9 +47,9 @@ Partial Friend Class frmStructure
             modWindows.HMA_CDF_Calc = False
             modWindows.buttonCDFgraph = False
 
-            ' Layer 1 gets a minimum thickness of 5 only when its codes are 1 and 18; otherwise it
-            ' gets 4.
-            If jobLCode(FEDFAA1.ISect, 1) = 1 And jobLCode(FEDFAA1.ISect, 2) = 18 Then
+            ' Layer 1 gets a minimum thickness of 5 only when the selected section's codes are 1
+            ' and 18; otherwise it gets 4.
+            If jobLCode(lstStrFiles.SelectedIndex + 1, 1) = 1 And jobLCode(lstStrFiles.SelectedIndex + 1, 2) = 18 Then
                 ThickMin(1) = 5
             Else
                 ThickMin(1) = 4

@@ -537,15 +537,13 @@ Partial Friend Class frmStructure
 				
 				If UndefinedLayer Or AC_Note320 Or _
 					AC_Note328 Or P208_60kMoreCase Then
-					S = S & "Structure"
-					If Life <> 20 Then
-						S = S & " and "
-					End If
+					If Not S.EndsWith("Structure") Then S = S & "Structure"
 				End If
 				
 				' For example, an undefined layer with Life = 25 gives "Non-Standard Structure and
 				' Life", while a standard structure with Life = 25 gives "Non-Standard Life".
 				If Life <> 20 Then
+					If S.EndsWith("Structure") Then S = S & " and "
 					S = S & "Life"
 				End If
 				
@@ -566,14 +564,6 @@ Partial Friend Class frmStructure
 				
 			End With
 			
-			Gr1.Dispose()
-			Pen1.Dispose()
-			LabelFont.Dispose()
-			StructureFont.Dispose()
-			FillBrush.Dispose()
-			CrossBrush.Dispose()
-			sgFormat.Dispose()
-			
 			
 		Catch ex As Exception
 			Dim message As String = ex.Message
@@ -581,6 +571,14 @@ Partial Friend Class frmStructure
 			message = message & ex.StackTrace
 			message = message & Environment.NewLine & Environment.NewLine
 			MsgBox(message)
+		Finally ' also after the standard structure's early exit
+			Gr1.Dispose()
+			Pen1.Dispose()
+			LabelFont.Dispose()
+			StructureFont.Dispose()
+			FillBrush.Dispose()
+			CrossBrush.Dispose()
+			sgFormat.Dispose()
 		End Try
 	End Sub
 	

@@ -238,7 +238,6 @@ Partial Friend Class frmStructure
                         S = S & VB6.Format(Temp1, "0") & " to " & VB6.Format(Temp2, "#,##0") & " %."
                         S = S & NL2 & "Percent CDFU has been set to " & VB6.Format(DefaultLifeExistPCC(LCode(1)), "0") & " %."
                         Ret = MsgBoxDQ(S, 0, "Changing Percent CDFU")
-                        LifeExistPCC = 100
                      End If
                   End If
                Else
@@ -339,6 +338,7 @@ Partial Friend Class frmStructure
                   S = S & VB6.Format(Temp, "0.0") & " to " & VB6.Format(Temp1, UnitsOut.pciFormat) & " " & UnitsOut.pciName & "."
                   S = S & NL2 & "Enter the new value in " & UnitsOut.pciName & " and click OK or press Enter."
                   S = S & NL2 & "Click Cancel at any time to retain the old value."
+                  SS = "Subgrade k Value"
 
                   If GetInputSingle(S, SS, SVS) Then
                      ' Subgrade entries are clamped to the range, unlike layer moduli, which fall
@@ -362,6 +362,7 @@ Partial Friend Class frmStructure
                   S = S & VB6.Format(Temp, "0.0") & " to " & VB6.Format(Temp1, "0.0") & " percent." & NL2
                   S = S & "Enter the new value in percent and click OK or press Enter."
                   S = S & NL2 & "Click Cancel at any time to retain the old value."
+                  SS = "Subgrade CBR"
 
                   If GetInputSingle(S, SS, SVS) Then
                      If SVS < Temp Then SVS = Temp

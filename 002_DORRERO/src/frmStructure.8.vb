@@ -34,6 +34,10 @@ Partial Friend Class frmStructure
 					lstStrFiles.SelectedIndex = i 'Fires frmStructure.SelectIndexChanged unless DesignStr = called directly
 					'Below is the portion of cmdAddDelete_Click that calls the design procedure when users clicks Design Structure button.
 					cmdAddDelete_Click(eventSender, eventArgs)
+					' Spins the message loop until the design started by cmdAddDelete_Click clears
+					' DesigningStr, so the section is finished before its results are written and saved
+					' and the next one is selected.
+					Do : System.Windows.Forms.Application.DoEvents() : Loop While FEDFAA1.DesigningStr = True
 					Dim TimeFileNum, ThickFileNum As Integer
 					Dim CoverMessage As String
 					Dim AC As Short
@@ -73,10 +77,6 @@ Partial Friend Class frmStructure
 						PrintLine(ThickFileNum, "Job: " & FEDFAA1.JobName & "   Sect: " & FEDFAA1.LPad(8, FEDFAA1.SectName) & " Thick: " & FEDFAA1.LPad(8, VB6.Format(FEDFAA1.Thick(1), "###.0000")) & "  CDF: " & FEDFAA1.LPad(8, VB6.Format(CDFPic, "##0.000")) & CoverMessage & "  Time: " & FEDFAA1.LPad(8, VB6.Format(FEDFAA1.tdiff / 60, "##0.00")) & " min.  LED13  " & Format(FEDFAA1.LEDFAA13Thick, "###.0000"))
 						FileClose(ThickFileNum)
 					End If
-					' Spins the message loop until the design started by cmdAddDelete_Click clears
-					' DesigningStr, so the section is finished before it is saved and the next one
-					' is selected.
-					Do : System.Windows.Forms.Application.DoEvents() : Loop While FEDFAA1.DesigningStr = True
 					' Designed still holding the date that cmdModifyStr_Click stores to mark "not
 					' yet designed" stops the batch here, before this section is saved.
 					If FEDFAA1.Designed = #11/1/1971# Then Exit For

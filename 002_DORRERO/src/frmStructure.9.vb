@@ -436,6 +436,18 @@ L10:            ILayer = 0
             Exit Sub
 
         Finally
+            ' An error that ended the run leaves DesigningStr set: the run is ended as at L10.
+            If DesigningStr Then
+                DesigningStr = False
+                ETimeMessage = "ETimeStop"
+                For iTemp = 0 To 6
+                    chkOptions(iTemp).Enabled = True
+                Next
+                Me.Text = frmStructureCaption
+                cmdSaveStr.Text = "&Save Structure"
+                cmdBack.Enabled = True : cmdAddDelete.Enabled = True : cmdLife.Enabled = True : cmdModifyStr.Enabled = True
+                cmdAircraft.Enabled = True : lstStrFiles.Enabled = True : picStructure.Enabled = True
+            End If
         End Try
     End Sub
     

@@ -62,7 +62,7 @@ Public Class frmViewCDF
         For I = 1 To 41
             If CDFmax < CDFdata2(1, NAC + 1, I) Then CDFmax = CDFdata2(1, NAC + 1, I)
         Next I
-        If CDFmax > 0.1 Then
+        If CDFmax > 0.1 Or CDFmax = 0 Then
             Label3.Text = Label3.Text & Math.Round(CDFmax, 2)
         Else
             ' Example: for 0.0123, Log10 is -1.91, so SngMax is 10^2*100 = 10000, and the label
@@ -97,7 +97,7 @@ Public Class frmViewCDF
             ' font or the spaces moves them.
             graph.DrawString("-400        -300        -200        -100           0           100          200         300         400", PrintFont10, ACnameBrush, 0, PictureBox1.Height * 0.89)
         Else
-            graph.DrawString("-10,000  -7,500    -5,000     -2,000          0         2,500      5,000      7,500     10,000", PrintFont10, ACnameBrush, 0, PictureBox1.Height * 0.89)
+            graph.DrawString("-10,000  -7,500    -5,000     -2,500          0         2,500      5,000      7,500     10,000", PrintFont10, ACnameBrush, 0, PictureBox1.Height * 0.89)
         End If
 
         Dim StrCDFmax As String

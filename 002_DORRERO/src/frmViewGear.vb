@@ -407,9 +407,9 @@ Friend Class frmViewGear
             TrackBy2 = 0
             Dim Belly As Single = 0
 
-            ' This name returns after the rulers and center mark, so no wheels or libEVPTX points
-            ' are drawn for it.
-            If ACName(IC) = "B-52" Then Exit Sub
+            ' This name ends the drawing after the rulers and center mark, so no wheels or libEVPTX
+            ' points are drawn for it.
+            If ACName(IC) = "B-52" Then GoTo Drawn
 
             ' Branches are tried in order and the first match wins. The name exclusions here and
             ' below route those aircraft to later branches.
@@ -438,7 +438,7 @@ Friend Class frmViewGear
             ElseIf (AC(LI).libIGear = 3 Or ACName(IC) = "C-5" Or ACName(IC) = "NLA-A" Or ACName(IC) = "C-130") And ACName(IC) <> "IL86" Then
 
                 If AC(LI).libB = 0 Then
-                    For J = 1 To 2
+                    For J = 1 To AC(LI).libNTires
                         xCenter = xCenter + AC(LI).libTX(J)
                         yCenter = yCenter + AC(LI).libTY(J)
                     Next
@@ -605,8 +605,10 @@ Friend Class frmViewGear
                     GraphicsFig.FillEllipse(brColor, CInt(-TTX), CInt(TTY), 3, 3)
                 Next
             End If
+Drawn:
             GraphicsFig.Dispose()
             brColor.Dispose()
+            GraphicsStr.Dispose() : penSet.Dispose() : fntSetFont.Dispose() : strFormat.Dispose() : MatrixF.Dispose()
 
         Catch ex As Exception
             Dim ErrStr As String = ex.Message
@@ -807,6 +809,7 @@ Friend Class frmViewGear
 
         ' A clone is kept because memoryImage is disposed below; the print handler draws this
         ' copy.
+        If Print_image IsNot Nothing Then Print_image.Dispose()
         Print_image = memoryImage.Clone
         ' Each device context is released before its Graphics object is disposed.
         myGraphics.ReleaseHdc(dc1)

@@ -69,7 +69,7 @@ Module modCoverageToPass
     ''' Scans lateral points from the lowest to the highest wheel offset and keeps the largest
     ''' summed Gaussian area across all tire widths. Callers must pass at least one wheel.
     ''' </summary>
-    Sub CoverageToPassCore(ByVal SigmaW As Double, TireWidth As Double, NWhls As Integer, YWhls() As Single, CtoPmax As Double, CtoPmaxPoint As Double)
+    Sub CoverageToPassCore(ByVal SigmaW As Double, TireWidth As Double, NWhls As Integer, YWhls() As Single, ByRef CtoPmax As Double, ByRef CtoPmaxPoint As Double)
         Dim j As Integer, i As Integer, yyy As Single
         Dim yy As Single
         Dim y As Single

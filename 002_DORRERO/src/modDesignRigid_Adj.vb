@@ -128,7 +128,8 @@ Module modDesignRigid_Adj
                     ' exceeded 10. In that case life cannot be resolved and the search stops.
                     ResetCDFMAXLast = True
                     LeafCDFRigid_Adj(CDFMAXNew, ResetCDFMAXLast, StressResponse)
-                    If ResetCDFMAXLast = True Then
+                    ' A CDF that does not move with the years gives the secant no step.
+                    If ResetCDFMAXLast = True Or CDFMAXNew = CDFMAXLast Then
                         S = "PCC stresses are too low" + NL
                         S = S & "to accurately compute life."
                         If BatchMode = False Then
@@ -654,6 +655,7 @@ Module modDesignRigid_Adj
         EvalDepth(1) = -Thick(1)
         UpdateCurrentSectData()
         WESModulus(Overflow, SubLayers)
+        If Overflow Then frmStructure.DefInstance.BeepTmrMsg("Error computing aggregate Modulus" & NL & "The design has been aborted", "Rigid Pavement Design") : Exit Sub
 
         frmStructure.DefInstance.DrawStructure()
         frmStructure.DefInstance.picStructure.Refresh()
@@ -989,6 +991,7 @@ Label102:
             julModulus(2) = Modulus2 * (0.02 + 0.0064 * MidSCI1 + (0.00584 * MidSCI1) ^ 2)
             If Overflow1 = True Then
                 Ret = MsgBoxDQ("AggErr in LeafLifeTotal_Adj 2", MsgBoxStyle.OkOnly, "AggErr")
+                DesigningStr = False
             Else
                 NEvalDepths = 1
                 EvalDepth(1) = -Thick(1)
@@ -1058,6 +1061,7 @@ Label102:
                     julModulus(2) = Modulus2 * (0.02 + 0.0064 * MidSCI1 + (0.00584 * MidSCI1) ^ 2)
                     If Overflow1 = True Then
                         Ret = MsgBoxDQ("AggErr in LeafLifeTotal 3", MsgBoxStyle.OkOnly, "AggErr")
+                        DesigningStr = False : julModulus(2) = ModulusinitialLayer2
                         Exit Function
                     End If
                     NEvalDepths = 1

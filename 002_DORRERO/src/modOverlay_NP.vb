@@ -125,7 +125,8 @@ SkipThisAC:
     ''' <summary>
     ''' Runs the full life analysis for overlay thickness Th. Returns total life (T1min + T2min)
     ''' minus the design Life: positive when Th gives more life than needed, negative when less.
-    ''' Returns 0 when the user interrupts, SCI_Mid goes negative, or the aggregate modulus fails.
+    ''' Returns 0 when the user interrupts, SCI_Mid goes negative, or the aggregate modulus fails;
+    ''' the last two also clear DesigningStr, which ends the design.
     ''' </summary>
     Public Function LeafLifeTotal_NP(ByRef Th As Single, ByRef NextraACout As Short) As Single
 
@@ -362,8 +363,8 @@ SkipThisAC:
             SCI_Mid = SCIB - (100 / Nsection) / 2
 
             n = Modulus(2)
-            ' Ecum2 keeps the undamaged layer 2 modulus. Only the normal return restores
-            ' julModulus(2) from it; the early returns leave the reduced value in place.
+            ' Ecum2 keeps the undamaged layer 2 modulus. The normal and the aggregate modulus
+            ' returns restore julModulus(2) from it; the others leave the reduced value in place.
             Ecum2 = n
 
             UpdateCurrentSectData()
@@ -378,6 +379,7 @@ SkipThisAC:
                 Dim Te As String = "AggErr in LeafLifeTotal_NP 2"
                 Dim Ti As String = "AggErr"
                 Ret = MsgBoxDQ(Te, CallWin, Ti)
+                DesigningStr = False : julModulus(2) = Ecum2
                 Exit Function
             End If
 
@@ -474,6 +476,7 @@ SkipThisAC:
                     Dim Te As String = "AggErr in LeafLifeTotal 3"
                     Dim Ti As String = "AggErr"
                     Ret = MsgBoxDQ(Te, CallWin, Ti)
+                    DesigningStr = False : julModulus(2) = Ecum2
                     Exit Function
                 End If
 
@@ -643,6 +646,7 @@ SkipThisAC:
         UpdateCurrentSectData()
 
         WESModulus(bErr, SubLayers)
+        If bErr Then frmStructure.DefInstance.BeepTmrMsg("Error computing aggregate Modulus" & NL & "The design has been aborted", "Rigid Pavement Design") : GoTo OutFiles
 
         frmStructure.DefInstance.DrawStructure()
 
@@ -1228,7 +1232,7 @@ OutFiles:
 
                     AM = New AMClassLib.clsAM
                     ' calls AM dll directly to avoid the LEDFAA_to_LEAF functions.
-                    If DesignType = 3 And NAC + NextraAC < 1 Then
+                    If DesignType = 3 And NAC + NextraAC >= 1 Then
                         ReDim oneAircraftR(NAC + NextraAC, 2)
                         ReDim oneSingleAircraft(1)
                         ReDim oneSingleResponse(1, 1)
@@ -1319,7 +1323,8 @@ OutFiles:
                             Overflow = True
                             LeafCDFRigid_NP(CDFMAX, Overflow, oneAircraftR)
 
-                            If Overflow = True Then
+                            ' A CDF that does not move with the years gives the secant no step.
+                            If Overflow = True Or CDFMAX = CDFF Then
                                 S = "PCC stresses are too low" & NL
                                 S = S & "to accurately compute life."
                                 If CDF.BatchMode = False Then Ret = MsgBoxDQ(S, 0, "Computing Life")
