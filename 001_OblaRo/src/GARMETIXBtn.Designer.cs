@@ -124,6 +124,7 @@ namespace OblaRo
         {
 
             mouseOver = false;
+            MouseIsOver = false;
             IsFocused = false;
             Invalidate();
             base.OnMouseLeave(e);
