@@ -141,6 +141,27 @@ Public Class DesignTests
     End Sub
 
     <Fact>
+    Public Sub ALifeWhoseCdfDoesNotChangeWithTheYearsEndsWithAMessage()
+        ' No departures: the CDF is 0 whatever the life.
+        Dim f As frmStructure = StructureWindowTests.OpenStructure("StillJob", "RigidNew", Sub() Array.Clear(jobRepsAnnual, 0, jobRepsAnnual.Length))
+        ' The rigid life is clicked from a timer and waited for here, so that a search that never ends fails the test.
+        StartupWindowTests.Later(Sub() f.cmdLife.PerformClick())
+        Dim Till As Date = Date.Now.AddSeconds(60)
+        Do : Threading.Thread.Sleep(100) : Loop Until UI.Shown.Count > 0 Or Date.Now > Till
+        Assert.StartsWith("Computing Life: PCC stresses are too low", Assert.Single(UI.Shown))
+        UI.WaitFor(Function() Not DesigningStr)
+        UI.Shown.Clear()
+        UI.Run(Sub()
+                   Assert.Equal("&Save Structure", f.cmdSaveStr.Text)
+                   ' The flexible life: no NaN life.
+                   f.lstStrFiles.SelectedIndex = StructureWindowTests.SectIndex("FlexNew") - 1
+                   f.cmdLife.PerformClick()
+                   Assert.StartsWith("Computing Life: Subgrade strains are too low", Assert.Single(UI.Shown))
+                   Assert.False(Single.IsNaN(LifeStr))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub BatchDesignsAndSavesEachSectionFromTheSelectedOneOn()
         Dim f As frmStructure = StructureWindowTests.OpenStructure("BatchJob", "RigidNew")
         UI.Run(Sub()

@@ -77,6 +77,10 @@ Public Class NotesWindowTests
                    n.Close()
                    Assert.False(n.IsDisposed)
                    Assert.Equal("Joints resealed in 2019.", Box.Text)
+                   ' Notes again, then Cancel: the edit is not read over.
+                   UI.Answers.Enqueue(MsgBoxResult.Cancel)
+                   n.cmdNotes.PerformClick()
+                   Assert.Equal("Joints resealed in 2019.", Box.Text)
 
                    ' Back, then Yes: the notes of the section are written and the start-up window returns.
                    UI.Answers.Enqueue(MsgBoxResult.Yes)
@@ -87,7 +91,7 @@ Public Class NotesWindowTests
                    ReadSectNotes()
                    Assert.Equal("Joints resealed in 2019.", NotesString)
                End Sub)
-        Assert.Equal(4, UI.Shown.Where(Function(s) s.StartsWith("Saving Notes:")).Count())
+        Assert.Equal(5, UI.Shown.Where(Function(s) s.StartsWith("Saving Notes:")).Count())
     End Sub
 
     <Fact>

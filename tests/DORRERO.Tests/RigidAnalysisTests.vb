@@ -142,6 +142,15 @@ Public Class RigidAnalysisTests
     End Sub
 
     <Fact>
+    Public Sub CoverageToPassCore_GivesTheLargestSumAndWhereItIs()
+        ' Duals at -17 and 17 in, tires 15 in wide: the largest sum is midway between them, scanned in 0.1 in steps.
+        Dim CtoPmax, CtoPmaxPoint As Double
+        modCoverageToPass.CoverageToPassCore(30.435, 15, 2, New Single() {0, -17, 17}, CtoPmax, CtoPmaxPoint)
+        Near(2 * CDF.GaussArea(9.5, 24.5, 30.435), CtoPmax, 0.00001)
+        Near(0, CtoPmaxPoint, 0.051)
+    End Sub
+
+    <Fact>
     Public Sub LEDFAA_to_LEAF_Rigid_AddsARowForTheSecondGearOfAWFBFAirplane()
         UI.Run(Sub()
         Dim AggErr As Boolean, Split As Boolean, k As Short

@@ -296,8 +296,8 @@ Public Class StartupWindowTests
 
     <Fact>
     Public Sub CopySectionsButtonCopiesThePickedSectionIntoThePickedJob()
-        Dim st As frmStartup = Start("Apron")
-        Dialogs.Enqueue(Name(Nothing))
+        Dim st As frmStartup = Start("Apron", "Full:100")
+        Dialogs.Enqueue(Name(Nothing)) : Dialogs.Enqueue(Name(Nothing))
         UI.Run(Sub()
                    SelectJob(st, "Samples")
                    Dim Height As Integer = st.Frame2.Height
@@ -315,13 +315,18 @@ Public Class StartupWindowTests
                    Assert.Equal(11, st.lstSects.Items.Count)
                    Assert.True(st.lstSects.Enabled)
                    Assert.False(st.lstJobs.Enabled)
+                   ' A job of 100 sections takes no more.
+                   st.lstSects.SelectedIndex = 5
+                   SelectJob(st, "Full")
                    st.cmdCopySection.PerformClick()
                    Assert.Equal("&Copy Sections", st.cmdCopySection.Text)
                    Assert.Equal(Height, st.Frame2.Height)
                    Assert.True(st.cmdNewJob.Visible)
                    Assert.True(st.lstJobs.Enabled)
                End Sub)
-        Assert.Equal({"Copying a Section"}, Captions)
+        Assert.Equal({"Copying a Section", "Copying a Section"}, Captions)
+        AssertShown("Copying a Section: The maximum number of sections in a job is  100")
+        Assert.Equal(100, JobSections("Full").Length)
         Assert.Equal({"PartBond01: 12 5 7 2"}, JobSections("Apron"))
         Assert.Equal({"PartBond01: 6"}, JobSections("Apron", "Airplane[1]/CDF"))
     End Sub

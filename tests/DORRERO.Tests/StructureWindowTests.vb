@@ -317,8 +317,10 @@ Public Class StructureWindowTests
                    Dim Pick = Function(k As Short) New Action(Of dlgLayerType)(Sub(d)
                                                                                   Seen.Add(d.optLayerType(LCode(2)).Checked)
                                                                                   Seen.Add(d.cmdOK.Bottom <= d.ClientSize.Height And d.cmdCancel.Bottom <= d.ClientSize.Height)
+                                                                                  ' A click on the type, then Enter: OK.
+                                                                                  d.optLayerType(k).Focus()
                                                                                   d.optLayerType(k).Checked = True
-                                                                                  d.cmdOK.PerformClick()
+                                                                                  GetType(Form).GetMethod("ProcessDialogKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, {Keys.Enter})
                                                                               End Sub)
                    Dim T As Timer = OnDialog(Pick(8S))
                    ' P-154 aggregate under the PCC: its default modulus, no R, the thickness kept (5 >= 4 in).
@@ -404,6 +406,7 @@ Public Class StructureWindowTests
                    Assert.Contains("Partially bonded overlays", S)
 
                    f.lstStrFiles.SelectedIndex = SectIndex("FlexP208") - 1
+                   Assert.Equal(5.0!, ThickMin(1)) ' HMA on P-208: 5 in at least
                    ClickBox(f, "StandardStr")
                    Assert.Contains("Item P-208", S)
 
