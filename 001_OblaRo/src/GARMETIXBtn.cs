@@ -1,5 +1,3 @@
-using System.Runtime.CompilerServices;
-using Microsoft.VisualBasic;
 using System;
 using System.Windows.Forms;
 using System.Drawing;
@@ -44,21 +42,7 @@ namespace OblaRo
             this.ForeColor = Color.Brown;
         }
 
-        [AccessedThroughProperty("Tp")]
-        private System.Windows.Forms.ToolTip _Tp;
-
-        internal virtual System.Windows.Forms.ToolTip Tp
-        {
-            get
-            {
-                return _Tp;
-            }
-            [MethodImpl(MethodImplOptions.Synchronized)]
-            set
-            {
-                _Tp = value;
-            }
-        }
+        private System.Windows.Forms.ToolTip Tp;
         bool MouseIsDown = false;
         bool mouseOver = false;
         bool IsFocused = false;
@@ -335,7 +319,7 @@ namespace OblaRo
 
 
             // To be enabled, &E has to be in text, so remove '&'
-            string newText = Strings.Replace(Text, "&", "", 1, -1, CompareMethod.Binary);
+            string newText = Text.Replace("&", "");
             // center text, get size first
             size = gr.MeasureString(newText, this.Font);
             // enabled-daling 
