@@ -83,8 +83,7 @@ namespace OblaRo
         }
         protected override void OnMouseMove(MouseEventArgs e)
         {
-            Button thebutton = this;
-            if (e.X <= 0 | (e.X >= thebutton.Width) | e.Y <= 0 | e.Y >= thebutton.Height)
+            if (e.X <= 0 | (e.X >= Width) | e.Y <= 0 | e.Y >= Height)
             {
                 MouseIsOver = false;
             }
@@ -268,24 +267,24 @@ namespace OblaRo
 
         void drawBorder(Graphics gr)
         {
-            Pen Ramppen;
+            Pen borderPen;
             // enabled
 
             if (isEnabled)
             {
-                Ramppen = new Pen(Color.Black, 3.0f);
+                borderPen = new Pen(Color.Black, 3.0f);
             }
 
             else
             {
 
 
-                Ramppen = new Pen(Color.Gray, 3.0f);
+                borderPen = new Pen(Color.Gray, 3.0f);
             }
 
             // draw rectangle
-            gr.DrawRectangle(Ramppen, 0, 0, Width - 1, Height - 1);
-            Ramppen.Dispose();
+            gr.DrawRectangle(borderPen, 0, 0, Width - 1, Height - 1);
+            borderPen.Dispose();
         }
         void UndrawBorder(Graphics gr)
         {
