@@ -907,7 +907,7 @@ Skip2:
 
     '*************************************************************************************************
     Private Sub lstSects_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstSects.MouseMove
-        Dim l As System.Windows.Forms.Cursor = System.Windows.Forms.Cursor.Current
+        Dim OldCursor As System.Windows.Forms.Cursor = System.Windows.Forms.Cursor.Current
         If e.Button = Windows.Forms.MouseButtons.Left And Not CopyingaSect Then
             ' DraggingSectSetup is only set by a left-button MouseDown on an item, so a move
             ' without that press starts no drag.
@@ -1123,7 +1123,7 @@ Skip2:
     '*************************************************************************************************
     'Sub cmdDemo_Click()
     Private Sub cmdDemo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDemo.Click
-        Dim j, k, ColdCopySect As Short
+        Dim j, k, DemoJobIndex As Short
         Try
             If DraggingSect Then
                 ResetDraggingSect()
@@ -1169,14 +1169,14 @@ Skip2:
             Me.Refresh()
             If Not DemoState Then GoTo SkipItemDelete
             ' Both the new job and "Samples" must be found in the list, or the demo stops.
-            ColdCopySect = CShort(-1)
+            DemoJobIndex = CShort(-1)
             k = CShort(-1)
             For j = 0 To lstJobs.Items.Count - 1
                 Debug.WriteLine(CStr(j) & VB6.GetItemString(lstJobs, j))
-                If LCase(VB6.GetItemString(lstJobs, j)) = LCase(InputFileName) Then ColdCopySect = j
+                If LCase(VB6.GetItemString(lstJobs, j)) = LCase(InputFileName) Then DemoJobIndex = j
                 If VB6.GetItemString(lstJobs, j) = "Samples" Then k = j
             Next j
-            If ColdCopySect = CShort(-1) Or k = CShort(-1) Then
+            If DemoJobIndex = CShort(-1) Or k = CShort(-1) Then
                 S = "An error has occurred." & NL & "The demo. will be terminated."
                 Ret = MsgBoxDQ(S, 0, "Demo Error")
                 DemoState = False
@@ -1200,7 +1200,7 @@ Skip2:
             lstJobs.Refresh()
             lstSects.Refresh()
             Delay()
-            lstJobs.SelectedIndex = ColdCopySect
+            lstJobs.SelectedIndex = DemoJobIndex
             lstJobs.Refresh()
             lstSects.Refresh()
             Me.Refresh()
@@ -1208,7 +1208,7 @@ Skip2:
             Call PushButton(cmdCopySection)
             lstJobs.Refresh()
             lstSects.Refresh()
-            lstJobs.SelectedIndex = ColdCopySect
+            lstJobs.SelectedIndex = DemoJobIndex
             lstJobs.Refresh()
             lstSects.Refresh()
             Me.Refresh()
@@ -1248,12 +1248,12 @@ Skip2:
 ' Cleanup runs on Cancel too. It looks for the demo job "DemoJob01" (the name the dialog suggests),
 ' ignoring case.
 SkipItemDelete:
-            ColdCopySect = CShort(-1)
+            DemoJobIndex = CShort(-1)
             For j = 0 To lstJobs.Items.Count - 1
-                If UCase(VB6.GetItemString(lstJobs, j)) = "DEMOJOB01" Then ColdCopySect = j : Exit For
+                If UCase(VB6.GetItemString(lstJobs, j)) = "DEMOJOB01" Then DemoJobIndex = j : Exit For
             Next j
-            If Not ColdCopySect = CShort(-1) Then
-                lstJobs.SelectedIndex = ColdCopySect
+            If Not DemoJobIndex = CShort(-1) Then
+                lstJobs.SelectedIndex = DemoJobIndex
                 Call cmdDeleteJob_Click(sender, e)
                 lstJobs.Refresh()
                 lstSects.Refresh()
@@ -1636,7 +1636,7 @@ SkipItemDelete:
     '*************************************************************************************************
     'Sub cmdNewJob_Click()
     Private Sub cmdNewJob_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNewJob.Click
-        Dim selIndex As Short
+        Dim FileNum As Short
         Dim sFileFullName As String
         Dim outp As System.Xml.XmlTextWriter
         Try
@@ -1670,7 +1670,7 @@ SkipItemDelete:
             ' A job that already exists is never overwritten. A new job file holds only an empty
             ' JobInfo root.
             If Dir(FileName, FileAttribute.Normal) = "" Then
-                selIndex = FreeFile()
+                FileNum = FreeFile()
                 sFileFullName = FileName
                 outp = New System.Xml.XmlTextWriter(sFileFullName, System.Text.Encoding.UTF8)
                 outp.WriteStartDocument()
