@@ -643,7 +643,7 @@ Partial Friend Class frmStartup
                 ElseIf DesignType = 13 Then
                     S = "AC on Rigid"
                 End If
-                SS = CStr(SS) & vbTab & S
+                SS = SS & vbTab & S
                 lstSects.Items.Add(SS)
 
             Next ISect
@@ -759,8 +759,8 @@ Skip2:
                     InputFileName = SectName
                     InputFileNameCaption = "Copying a Section"
                     dlgFileNType = "CopySection"
-                    LastFormLeft = VB6.PixelsToTwipsX(CInt(Me.Left))
-                    LastFormTop = VB6.PixelsToTwipsY(CInt(Me.Top))
+                    LastFormLeft = VB6.PixelsToTwipsX(Me.Left)
+                    LastFormTop = VB6.PixelsToTwipsY(Me.Top)
                     dlgFileName.ShowDialog()
 
                     If InputFileName <> "" Then
@@ -1570,8 +1570,8 @@ SkipItemDelete:
             InputFileName = SectName
             InputFileNameCaption = "Creating a New Section"
             dlgFileNType = "NewSection"
-            LastFormLeft = VB6.PixelsToTwipsX(CInt(Me.Left))
-            LastFormTop = CShort(VB6.PixelsToTwipsY(CInt(Me.Top)))
+            LastFormLeft = VB6.PixelsToTwipsX(Me.Left)
+            LastFormTop = CShort(VB6.PixelsToTwipsY(Me.Top))
             dlgFileName.ShowDialog()
             If InputFileName = "" Then Exit Sub
 
@@ -1743,29 +1743,29 @@ SkipItemDelete:
             outp.WriteElementString("Name", INITLIBS.AC(i).libACName)
             ' Values pass through the current UnitsOut factors and formats, so the file's units
             ' follow the Metric box.
-            outp.WriteElementString("GrossWt", VB6.Format(INITLIBS.AC(i).libGL * UnitsOut.pounds, UnitsOut.poundsFormat).ToString)
-            outp.WriteElementString("MGpcnt", VB6.Format(INITLIBS.AC(i).libMGpcnt, "#0.00").ToString)
-            outp.WriteElementString("CP", VB6.Format(INITLIBS.AC(i).libCP * UnitsOut.pci, UnitsOut.pciFormat).ToString)
+            outp.WriteElementString("GrossWt", VB6.Format(INITLIBS.AC(i).libGL * UnitsOut.pounds, UnitsOut.poundsFormat))
+            outp.WriteElementString("MGpcnt", VB6.Format(INITLIBS.AC(i).libMGpcnt, "#0.00"))
+            outp.WriteElementString("CP", VB6.Format(INITLIBS.AC(i).libCP * UnitsOut.pci, UnitsOut.pciFormat))
             outp.WriteElementString("Gear", INITLIBS.AC(i).libGear)
             outp.WriteElementString("IGear", INITLIBS.AC(i).libIGear.ToString)
-            outp.WriteElementString("TT", VB6.Format(INITLIBS.AC(i).libTT * UnitsOut.inch, UnitsOut.inchFormat).ToString)
-            outp.WriteElementString("TS", VB6.Format(INITLIBS.AC(i).libTS * UnitsOut.inch, UnitsOut.inchFormat).ToString)
-            outp.WriteElementString("TG", VB6.Format(INITLIBS.AC(i).libTG * UnitsOut.inch, UnitsOut.inchFormat).ToString)
-            outp.WriteElementString("B", VB6.Format(INITLIBS.AC(i).libB * UnitsOut.inch, UnitsOut.inchFormat).ToString)
+            outp.WriteElementString("TT", VB6.Format(INITLIBS.AC(i).libTT * UnitsOut.inch, UnitsOut.inchFormat))
+            outp.WriteElementString("TS", VB6.Format(INITLIBS.AC(i).libTS * UnitsOut.inch, UnitsOut.inchFormat))
+            outp.WriteElementString("TG", VB6.Format(INITLIBS.AC(i).libTG * UnitsOut.inch, UnitsOut.inchFormat))
+            outp.WriteElementString("B", VB6.Format(INITLIBS.AC(i).libB * UnitsOut.inch, UnitsOut.inchFormat))
             outp.WriteElementString("NTires", INITLIBS.AC(i).libNTires.ToString)
             outp.WriteStartElement("Wheel_Coordinates")
             Dim j As Short
             ' Element 0 is skipped; coordinate arrays are used from index 1.
             For j = 1 To INITLIBS.AC(i).libTX.Length - 1
-                outp.WriteElementString("TX", Format(INITLIBS.AC(i).libTX(j), "###0.00").ToString)
-                outp.WriteElementString("TY", Format(INITLIBS.AC(i).libTY(j), "###0.00").ToString)
+                outp.WriteElementString("TX", Format(INITLIBS.AC(i).libTX(j), "###0.00"))
+                outp.WriteElementString("TY", Format(INITLIBS.AC(i).libTY(j), "###0.00"))
             Next
             outp.WriteEndElement()
             outp.WriteElementString("NEVPTS", INITLIBS.AC(i).libNEVPTS.ToString)
             outp.WriteStartElement("Evaluation_Points")
             For j = 1 To INITLIBS.AC(i).libEVPTX.Length - 1
-                outp.WriteElementString("EVPTX", Format(INITLIBS.AC(i).libEVPTX(j), "###0.00").ToString)
-                outp.WriteElementString("EVPTY", Format(INITLIBS.AC(i).libEVPTY(j), "###0.00").ToString)
+                outp.WriteElementString("EVPTX", Format(INITLIBS.AC(i).libEVPTX(j), "###0.00"))
+                outp.WriteElementString("EVPTY", Format(INITLIBS.AC(i).libEVPTY(j), "###0.00"))
             Next
             outp.WriteEndElement()
             outp.WriteEndElement()
