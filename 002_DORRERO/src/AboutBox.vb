@@ -35,14 +35,10 @@ Public Class AboutBox
         S = "Operating System:" & NL & "Total Physical Memory:" & NL
         S = S & "Free Physical Memory:"
         lblSystem.Text = S
-        Dim OSInfo As String
-        OSInfo = My.Computer.Info.OSFullName
-        S = OSInfo & NL
-        Dim prefix As String
-        prefix = S
+        S = My.Computer.Info.OSFullName & NL
         ' Both values are in bytes. The zero placeholders pad short numbers, so 5000 would show as
         ' 0,005,000 in the total field. Group separators follow the current culture.
-        S = prefix & My.Computer.Info.TotalPhysicalMemory.ToString("0,000,000") & NL & My.Computer.Info.AvailablePhysicalMemory.ToString("#,000,000")
+        S = S & My.Computer.Info.TotalPhysicalMemory.ToString("0,000,000") & NL & My.Computer.Info.AvailablePhysicalMemory.ToString("#,000,000")
         lblSystemValues.Text = S
     End Sub
 

@@ -1637,7 +1637,6 @@ SkipItemDelete:
     'Sub cmdNewJob_Click()
     Private Sub cmdNewJob_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNewJob.Click
         Dim FileNum As Short
-        Dim sFileFullName As String
         Dim outp As System.Xml.XmlTextWriter
         Try
             If DraggingSect Then
@@ -1671,8 +1670,7 @@ SkipItemDelete:
             ' JobInfo root.
             If Dir(FileName, FileAttribute.Normal) = "" Then
                 FileNum = FreeFile()
-                sFileFullName = FileName
-                outp = New System.Xml.XmlTextWriter(sFileFullName, System.Text.Encoding.UTF8)
+                outp = New System.Xml.XmlTextWriter(FileName, System.Text.Encoding.UTF8)
                 outp.WriteStartDocument()
                 outp.WriteStartElement("JobInfo")
                 outp.WriteEndElement()
@@ -1728,11 +1726,9 @@ SkipItemDelete:
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim fname As String
         Dim outp As System.Xml.XmlTextWriter
 
-        fname = "FAAairplaneLibrary.xml"
-        outp = New System.Xml.XmlTextWriter(fname, System.Text.Encoding.UTF8)
+        outp = New System.Xml.XmlTextWriter("FAAairplaneLibrary.xml", System.Text.Encoding.UTF8)
         outp.WriteStartDocument()
         outp.WriteStartElement("FAAairplaneLibrary")
 
