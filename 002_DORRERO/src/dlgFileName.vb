@@ -180,7 +180,7 @@ Partial Public Class dlgFileName
         Dim KeyCode As Integer = e.KeyCode
         Dim Shift As Integer = CInt(e.KeyData) \ &H10000
 
-        If (35 <= KeyCode And KeyCode <= 40) Or KeyCode = Keys.Delete Then
+        If (Keys.End <= KeyCode And KeyCode <= Keys.Down) Or KeyCode = Keys.Delete Then
             ' Key code is End, Home, Cursor keys, or Delete.
             FirstKey = True
         End If

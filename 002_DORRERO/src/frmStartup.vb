@@ -696,7 +696,7 @@ Partial Friend Class frmStartup
 
     '*************************************************************************************************
     Private Sub lstJobs_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstJobs.KeyDown
-        If e.KeyValue = 46 Then 'Delete key
+        If e.KeyValue = Keys.Delete Then 'Delete key
             cmdDeleteJob_Click(sender, e)
         End If
     End Sub
@@ -979,7 +979,7 @@ Skip2:
 #Region "2nd Part of Startup"
     '*************************************************************************************************
     Private Sub lstSects_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstSects.KeyDown
-        If e.KeyValue = 46 Then 'Delete key
+        If e.KeyValue = Keys.Delete Then 'Delete key
             cmdDeleteSect_Click(sender, e)
         End If
 
