@@ -9,27 +9,27 @@ Module modCoverageToPass
         'determine coverage to pass criteria
         Dim tridx() As Double
         Dim trLGY() As Single
-        Dim CtopA, CtoPmax, CtoPmin, LoadPassAtx, WheelSpacing As Double
+        Dim CtoPmaxPointA, CtoPmax, CtoPmaxPoint, LoadPassAtx, SigmaW As Double
         Dim j, jx, i, ix, NWhls As Integer
-        Dim Stance, CtoPmaxPoint As Double
+        Dim TireWidth, CtoPmaxA As Double
         Dim L() As Boolean
         ' Example: a WheelRadius of 10 gives 2 * 10 * 0.7906, about 15.81, used as the tire width
         ' in both passes.
-        Stance = 2 * WheelRadius * Math.Sqrt(0.625)
-        WheelSpacing = 17.4
-        WheelSpacing = 30.435
+        TireWidth = 2 * WheelRadius * Math.Sqrt(0.625)
+        SigmaW = 17.4
+        SigmaW = 30.435
         ' With no wheels both passes are skipped, because the scan needs at least one wheel to set
         ' its range.
         If NWheels = 0 Then
             CtoPmax = 0
+            CtoPmaxA = 0
             CtoPmaxPoint = 0
-            CtoPmin = 0
-            CtopA = 0
+            CtoPmaxPointA = 0
             Debug.Print("NWheels = 0")
             Exit Sub
         End If
 
-        CoverageToPassCore(WheelSpacing, Stance, NWheels, YWheels, CtoPmax, CtoPmin)
+        CoverageToPassCore(SigmaW, TireWidth, NWheels, YWheels, CtoPmax, CtoPmaxPoint)
         'redistribute wheels
         ReDim tridx(NWheels + 1), trLGY(NWheels + 1), L(NWheels + 1)
 
@@ -45,7 +45,7 @@ Module modCoverageToPass
             For j = i + 1 To NWheels
                 ' Only the later wheel j is dropped, so the first wheel of a close group stays and
                 ' wheel 1 is never dropped.
-                If Math.Abs(trLGY(j) - trLGY(i)) <= Stance / 2 And Math.Abs(tridx(j) - tridx(i)) <= 72 Then
+                If Math.Abs(trLGY(j) - trLGY(i)) <= TireWidth / 2 And Math.Abs(tridx(j) - tridx(i)) <= 72 Then
                     L(j) = False
                 End If
             Next
@@ -63,7 +63,7 @@ Module modCoverageToPass
         Next
         For i = 1 To NWheels
         Next
-        CoverageToPassCore(WheelSpacing, Stance, jx, trLGY, CtoPmaxPoint, CtopA)
+        CoverageToPassCore(SigmaW, TireWidth, jx, trLGY, CtoPmaxA, CtoPmaxPointA)
     End Sub
     ''' <summary>
     ''' Scans lateral points from the lowest to the highest wheel offset and keeps the largest
