@@ -70,7 +70,7 @@ Module modCoverageToPass
     ''' summed Gaussian area across all tire widths. Callers must pass at least one wheel.
     ''' </summary>
     Sub CoverageToPassCore(ByVal SigmaW As Double, TireWidth As Double, NWhls As Integer, YWhls() As Single, ByRef CtoPmax As Double, ByRef CtoPmaxPoint As Double)
-        Dim j As Integer, i As Integer, yyy As Single
+        Dim j As Integer, i As Integer, yPoint As Single
         Dim yy As Single
         Dim y As Single
         Dim p As Single
@@ -83,7 +83,7 @@ Module modCoverageToPass
         Dim ymax As Single = -1.0E+35
 
         Dim ystep As Single
-        Dim yola As Single
+        Dim yDist As Single
         Dim den As Single
 
         For j = 1 To NWhls
@@ -95,25 +95,25 @@ Module modCoverageToPass
         ' Example: offsets 0 to 5 give 50 steps and 51 points, both ends included. With no wheels
         ' the sentinels make CInt overflow.
         nltrib = CInt(((ymax) - ymin) / ystep)
-        yyy = ymin
+        yPoint = ymin
         CtoPmax = 0
         For i = 1 To nltrib + 1
             yosum = 0
             For j = 1 To NWhls
                 ' The distance is unsigned, so a wheel counts the same on either side of the
                 ' point.
-                yola = Math.Abs(YWhls(j) - yyy)
-                p = yola - TireWidth / 2
-                y = yola + TireWidth / 2
+                yDist = Math.Abs(YWhls(j) - yPoint)
+                p = yDist - TireWidth / 2
+                y = yDist + TireWidth / 2
                 LoadPass = CDF.GaussArea(p, y, CSng(SigmaW))
                 yosum = yosum + LoadPass
             Next
             ' Strict comparison keeps the first, lowest point on ties.
             If yosum > CtoPmax Then
                 CtoPmax = yosum
-                CtoPmaxPoint = yyy
+                CtoPmaxPoint = yPoint
             End If
-            yyy = yyy + ystep
+            yPoint = yPoint + ystep
         Next
     End Sub
 End Module
