@@ -36,7 +36,7 @@ Module modOVERLAY_NP
         Dim Mid2SCI As Single
 
         Dim CurLife As Single, LifeExistA As Single, y As Single, a As Single, b As Single, temp As Single
-        Dim LastAggDam As Single, HighLife As Single
+        Dim LowLife As Single, HighLife As Single
         Dim Next_y As Single
 
         TotalCDF = 0
@@ -75,9 +75,9 @@ Module modOVERLAY_NP
                         i = DREP(a, b, j)
                     Loop Until i > y
 
-                    ' In both branches LastAggDam is the lower bound and HighLife the upper bound
+                    ' In both branches LowLife is the lower bound and HighLife the upper bound
                     ' of the bisection.
-                    LastAggDam = CurLife
+                    LowLife = CurLife
                     HighLife = temp
                 Else
                     Do
@@ -87,13 +87,13 @@ Module modOVERLAY_NP
                         i = DREP(a, b, j)
                     Loop Until i < y
 
-                    LastAggDam = temp
+                    LowLife = temp
                     HighLife = CurLife
                 End If
 
                 Do Until Math.Abs(i - y) < 0.2
 
-                    temp = (LastAggDam + HighLife) / 2
+                    temp = (LowLife + HighLife) / 2
 
                     a = 0 + T1min
                     b = temp + T1min
@@ -102,7 +102,7 @@ Module modOVERLAY_NP
                     If i > y Then
                         HighLife = temp
                     Else
-                        LastAggDam = temp
+                        LowLife = temp
                     End If
 
                 Loop
