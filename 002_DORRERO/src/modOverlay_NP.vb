@@ -352,7 +352,7 @@ SkipThisAC:
             SCIReduction(LastTT, CurDT, CallowA, CallowE, LastSCI, CurSCI, Nsection)
             T2min = CurDT
             LeafLifeTotal_NP = T1min + T2min - Life
-            NextraACout = CShort(NextraAC)
+            NextraACout = NextraAC
             Exit Function
         Else
             Life2 = i
@@ -530,7 +530,7 @@ SkipThisAC:
             LeafLifeTotal_NP = T1min + T2min - Life
 
             julModulus(2) = Ecum2
-            NextraACout = CShort(NextraAC)
+            NextraACout = NextraAC
         End If
 
     End Function
