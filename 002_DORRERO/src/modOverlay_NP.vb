@@ -375,10 +375,7 @@ SkipThisAC:
             julModulus(2) = n * (0.02 + (0.0064 * SCI_Mid) + ((0.00584 * SCI_Mid) ^ 2))
 
             If bErr Then
-                Dim CallWin As Short = 0 'OK Only
-                Dim Te As String = "AggErr in LeafLifeTotal_NP 2"
-                Dim Ti As String = "AggErr"
-                Ret = MsgBoxDQ(Te, CallWin, Ti)
+                Ret = MsgBoxDQ("AggErr in LeafLifeTotal_NP 2", 0, "AggErr")
                 DesigningStr = False : julModulus(2) = Ecum2
                 Exit Function
             End If
@@ -472,10 +469,7 @@ SkipThisAC:
 
                 julModulus(2) = n * (0.02 + (0.0064 * SCI_Mid) + ((0.00584 * SCI_Mid) ^ 2))
                 If bErr Then
-                    Dim CallWin As Short = 0 'OK Only
-                    Dim Te As String = "AggErr in LeafLifeTotal 3"
-                    Dim Ti As String = "AggErr"
-                    Ret = MsgBoxDQ(Te, CallWin, Ti)
+                    Ret = MsgBoxDQ("AggErr in LeafLifeTotal 3", 0, "AggErr")
                     DesigningStr = False : julModulus(2) = Ecum2
                     Exit Function
                 End If
