@@ -568,7 +568,7 @@ SkipThisAC:
     ''' <summary>
     ''' Searches overlay thickness Thick(1) until the life difference from LeafLifeTotal_NP is
     ''' within LifeError. It first steps by DThick toward the sign change, up to 10 steps, never
-    ''' below the minimum xyz. Once bracketed (Ijk = 1), each new point comes from Interpolation
+    ''' below the minimum MinOverlayThick. Once bracketed (Ijk = 1), each new point comes from Interpolation
     ''' between the ends. After more than 12 evaluations the current thickness is accepted.
     ''' </summary>
     Sub DesignRigidOverlay_NP()
@@ -584,7 +584,7 @@ SkipThisAC:
         Dim m As Short
         Dim LastThick As Single, Thick1 As Single, PrevThick As Single
         Dim StartTime As Integer
-        Dim xyz As Single
+        Dim MinOverlayThick As Single
         Dim jc As Integer, k As Integer
         Dim z3 As Single, z4 As Single
 
@@ -624,13 +624,13 @@ SkipThisAC:
 
         OverlayLife = T1min + T2min
         S = LayerType(LCode(1))
-        ' xyz is the minimum overlay thickness, chosen by overlay type.
+        ' MinOverlayThick is the minimum overlay thickness, chosen by overlay type.
         If ((S = "AC Overlay") Or (S = "Undefined")) Then
-            xyz = ThickMin(10)
+            MinOverlayThick = ThickMin(10)
         ElseIf S = "PCC Overlay Unbond" Then
-            xyz = ThickMin(11)
+            MinOverlayThick = ThickMin(11)
         Else
-            xyz = ThickMin(12)
+            MinOverlayThick = ThickMin(12)
         End If
 
         NEvalDepths = 1
@@ -678,7 +678,7 @@ SkipThisAC:
             System.Diagnostics.Debug.WriteLine(" LifeTotal: 750 in LeafDesignRigidOverlay")
             System.Diagnostics.Debug.WriteLine("B =   " & LifeDiff & "  Thick(1)=" & Thick(1) & "   AA= " & Delt)
 
-            System.Diagnostics.Debug.WriteLine("Th2 = " & Thick1 & "  tth2=" & xyz & OverlayLife & Life)
+            System.Diagnostics.Debug.WriteLine("Th2 = " & Thick1 & "  tth2=" & MinOverlayThick & OverlayLife & Life)
 
             If Math.Abs(LifeDiff) < LifeError Then
                 GoTo SetThickness
@@ -693,8 +693,8 @@ SkipThisAC:
             ' life difference here, not a thickness.
             If LifeDiff > 0 Then
                 ThickOld = LifeDiff
-                If Math.Abs(LifeDiff) < LifeError Or (Thick1 = xyz And OverlayLife > Life) Then
-                    'Added since in some cases last Thick1 = Xyz and the life>XET but not accurate
+                If Math.Abs(LifeDiff) < LifeError Or (Thick1 = MinOverlayThick And OverlayLife > Life) Then
+                    'Added since in some cases last Thick1 = MinOverlayThick and the life>XET but not accurate
                     If Not ((NStrIterations = 0) And (Math.Abs(Thick(1) - Delt) < 0.1)) Then
                         OverlayThk = Thick(1)
                         GoTo Converged
@@ -717,7 +717,7 @@ SkipThisAC:
                     Thick1 = LastThick - DThick
                     ' Never go below the minimum. If life is still above Life at the minimum, the
                     ' search ends there.
-                    If Thick1 < xyz Then Thick1 = xyz
+                    If Thick1 < MinOverlayThick Then Thick1 = MinOverlayThick
                     julThick(1) = Thick1
 
                     EvalDepth(1) = -julThick(1)
@@ -742,7 +742,7 @@ SkipThisAC:
                     frmStructure.DefInstance.picStructure.Refresh()
 
                     If Not DesigningStr Then GoTo OutFiles
-                    If (Thick1 = xyz And OverlayLife > Life) Then GoTo SetThickness
+                    If (Thick1 = MinOverlayThick And OverlayLife > Life) Then GoTo SetThickness
                     ' m counts the steps of this walk; more than 9 gives up.
                     If m > 9 Then GoTo NotConverged
                 Loop Until LifeDiff < 0
@@ -819,9 +819,9 @@ Converged:
 
         System.Diagnostics.Debug.WriteLine(" The Designed Thickness of Overlay =  " & OverlayThk)
         System.Diagnostics.Debug.WriteLine(" The Design Life = " & OverlayLife)
-        ' OverlayThk equal to xyz means even the minimum thickness gives more than the design
+        ' OverlayThk equal to MinOverlayThick means even the minimum thickness gives more than the design
         ' life.
-        If OverlayThk = xyz Then
+        If OverlayThk = MinOverlayThick Then
             S = "Minimum thickness has been reached." & NL
             S = S & "The calculated life is still greater than" & NL
             S = S & "the required design life." & NL2
