@@ -577,7 +577,7 @@ SkipThisAC:
 
         Dim bErr As Boolean
         Dim NextraOut As Short
-        Dim Life1 As Single, ThickOld As Single
+        Dim Life1 As Single, LifeSurplus As Single
         Dim Delt As Single
         Dim LifeDiff As Single
         Dim V As Single
@@ -689,10 +689,9 @@ SkipThisAC:
             End If
 
             ' Life surplus, so thin the overlay. Throughout, Delt is the thin bracket end with
-            ' deficit Life1 < 0 and V is the thick end with surplus ThickOld > 0. ThickOld holds a
-            ' life difference here, not a thickness.
+            ' deficit Life1 < 0 and V is the thick end with surplus LifeSurplus > 0.
             If LifeDiff > 0 Then
-                ThickOld = LifeDiff
+                LifeSurplus = LifeDiff
                 If Math.Abs(LifeDiff) < LifeError Or (Thick1 = MinOverlayThick And OverlayLife > Life) Then
                     'Added since in some cases last Thick1 = MinOverlayThick and the life>XET but not accurate
                     If Not ((NStrIterations = 0) And (Math.Abs(Thick(1) - Delt) < 0.1)) Then
@@ -706,7 +705,7 @@ SkipThisAC:
                 If Ijk <> 0 Then
                     V = Thick(1)
                     z3 = Life1 + Life
-                    z4 = ThickOld + Life
+                    z4 = LifeSurplus + Life
                     Interpolation(Delt, V, z3, z4, Thick(1))
                     Continue Do
                 End If
@@ -722,7 +721,7 @@ SkipThisAC:
 
                     EvalDepth(1) = -julThick(1)
 
-                    ThickOld = LifeDiff
+                    LifeSurplus = LifeDiff
 
                     Thick(1) = Thick1
                     LifeDiff = LeafLifeTotal_NP(Thick1, NextraOut)
@@ -761,7 +760,7 @@ SkipThisAC:
                 If Ijk <> 0 Then
                     Delt = Thick(1)
                     z4 = Life1 + Life
-                    z3 = ThickOld + Life
+                    z3 = LifeSurplus + Life
                     Interpolation(Delt, V, z4, z3, Thick(1))
                     Continue Do
                 End If
@@ -794,12 +793,12 @@ SkipThisAC:
 
                 Delt = LastThick
                 V = Thick1
-                ThickOld = LifeDiff
+                LifeSurplus = LifeDiff
             End If
 
             Ijk = 1
             z4 = Life1 + Life
-            z3 = ThickOld + Life
+            z3 = LifeSurplus + Life
             Interpolation(Delt, V, z4, z3, Thick(1))
         Loop
 
