@@ -1135,8 +1135,8 @@ OutFiles:
     ''' </summary>
     Sub DesignRigid_NP()
 
-        Static Stress(80) As Double
-        Static StressConst(80) As Double
+        Static SavedCDF(80) As Double
+        Static SavedCDFMax(80) As Double
         Static oneAircraftR(,) As Double
         Static TimeStart_ As Integer
         Static PcntCDFUF As Single
@@ -1291,8 +1291,8 @@ OutFiles:
                         ' The design-life CDF tables are saved so they can be restored after the
                         ' life search, when AircraftLifeCDFvsDesignLife is set.
                         For ii = 1 To NAC
-                            Stress(ii) = jobCDFtable(ISect, ii)
-                            StressConst(ii) = jobCDFacrftMaxtable(ISect, ii)
+                            SavedCDF(ii) = jobCDFtable(ISect, ii)
+                            SavedCDFMax(ii) = jobCDFacrftMaxtable(ISect, ii)
                         Next ii
 
                         ' The search starts from Life with the CDF just computed, and from 1.1
@@ -1346,8 +1346,8 @@ OutFiles:
                         If CDF.AircraftLifeCDFvsDesignLife = True Then
 
                             For ii = 1 To NAC
-                                jobCDFtable(ISect, ii) = Stress(ii)
-                                jobCDFacrftMaxtable(ISect, ii) = StressConst(ii)
+                                jobCDFtable(ISect, ii) = SavedCDF(ii)
+                                jobCDFacrftMaxtable(ISect, ii) = SavedCDFMax(ii)
                             Next
                         End If
                         frmStructure.DefInstance.DrawStructure()
