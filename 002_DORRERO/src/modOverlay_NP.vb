@@ -1145,7 +1145,7 @@ OutFiles:
         Static ii As Short
         Static CDFMAX As Single
         Static Overflow As Boolean
-        Static Old2_CDF As Single
+        Static BaseThick As Single
         Static Life2 As Single
         Static CDFF As Single
         Static AggErr As Boolean
@@ -1400,9 +1400,9 @@ OutFiles:
                             End If
                         End If
 
-                        ' Old2_CDF holds the base thickness and CDFF the base ln CDF. The
+                        ' BaseThick holds the base thickness and CDFF the base ln CDF. The
                         ' thickness is nudged by 1% to measure the slope z1.
-                        Old2_CDF = Thick(ILayer)
+                        BaseThick = Thick(ILayer)
                         CDFF = Math.Log(CDFMAX)
                         v = Thick(ILayer) * 0.01
                         Thick(ILayer) = Thick(ILayer) + v
@@ -1492,8 +1492,8 @@ AdjustThickness:
                 v = -CDFF * v / z1
                 ' A step below the minimum clamps to the minimum. If the step would make the
                 ' thickness negative, 10% is taken off Thick(1) instead.
-                If (Old2_CDF + v) < ThickMin(LCode(ILayer)) Then
-                    If v < 0 And (Math.Abs(v) > Old2_CDF) Then
+                If (BaseThick + v) < ThickMin(LCode(ILayer)) Then
+                    If v < 0 And (Math.Abs(v) > BaseThick) Then
                         Thick(1) = Thick(1) * 0.9
                     Else
                         Thick(ILayer) = ThickMin(LCode(ILayer))
@@ -1504,7 +1504,7 @@ AdjustThickness:
                         If Thick(ILayer + 1) < ThickMin(LCode(ILayer + 1)) Then Thick(ILayer + 1) = ThickMin(LCode(ILayer + 1))
                     End If
                 Else
-                    Thick(ILayer) = Old2_CDF + v
+                    Thick(ILayer) = BaseThick + v
                 End If
             Loop
 
