@@ -1130,7 +1130,7 @@ OutFiles:
 
     ''' <summary>
     ''' Designs the top layer thickness by Newton steps on ln CDF. When LifeComputation is set, it
-    ''' instead finds the life at which CDF reaches 1. At most AircraftLoop passes run: 5, raised by
+    ''' instead finds the life at which CDF reaches 1. At most MaxPasses passes run: 5, raised by
     ''' 5 each time the next layer is halved.
     ''' </summary>
     Sub DesignRigid_NP()
@@ -1159,13 +1159,13 @@ OutFiles:
 
         Dim AM As AMClassLib.clsAM
         AM = New AMClassLib.clsAM
-        Dim AircraftLoop As Integer
+        Dim MaxPasses As Integer
 
         Dim oneSingleAircraft() As LEAFClassLib.clsLEAF.LEAFACParms
         Dim oneSingleResponse(,) As Double
         Dim intHolding() As Integer
 
-        AircraftLoop = 5 ' Number of thickness iterations before forced exit
+        MaxPasses = 5 ' Number of thickness iterations before forced exit
 
         Try
 
@@ -1200,9 +1200,9 @@ OutFiles:
                     ' Check for Error on Specified Thickness of PCC
                     NStrIterations = Istr
                     Istr = Istr + 1
-                    ' Istr counts passes; past AircraftLoop the current thickness is saved as the
+                    ' Istr counts passes; past MaxPasses the current thickness is saved as the
                     ' result.
-                    If Istr > AircraftLoop Then GoTo SaveResults
+                    If Istr > MaxPasses Then GoTo SaveResults
 
                     UpdateCurrentSectData()
 
@@ -1500,7 +1500,7 @@ AdjustThickness:
                     End If
                     If NPLayers > 2 And DesignType <> 3 Then
                         Thick(ILayer + 1) = Thick(ILayer + 1) * 0.5
-                        AircraftLoop = AircraftLoop + 5
+                        MaxPasses = MaxPasses + 5
                         If Thick(ILayer + 1) < ThickMin(LCode(ILayer + 1)) Then Thick(ILayer + 1) = ThickMin(LCode(ILayer + 1))
                     End If
                 Else
