@@ -1596,13 +1596,13 @@ SaveResults:
     End Sub
 
     ''' <summary>
-    ''' Same search as Calculate_CurDT_NP but over the whole span from SCI 0 (TTT) to SCIB, without
+    ''' Same search as Calculate_CurDT_NP but over the whole span from SCI 0 (SCI0) to SCIB, without
     ''' subtracting LastTT. lCurDT is the harmonic combination of the per-aircraft lives.
     ''' </summary>
     Sub Calculate_SCIB_0(ByRef lCurDT As Single, ByVal PCC_Stress(,) As Single)
 
         Dim TotalCDF As Single
-        Dim i As Single, j As Integer, TTT As Single
+        Dim i As Single, j As Integer, SCI0 As Single
         Dim LifeB(80) As Single
 
         Dim LifeExistA As Single, y As Single
@@ -1611,11 +1611,11 @@ SaveResults:
         Dim lLifeB As Single, Life0 As Single, LowLife As Single, HighLife As Single
 
         TotalCDF = 0
-        TTT = 0
+        SCI0 = 0
         For j = 1 To NAC + NextraAC
             If PCC_Stress(j, 2) < 1 Then GoTo SkipThisAC
             'Compute Life at First Time Step
-            LifeExistA = LogCAE_NP(TTT, RCon(2), PCC_Stress(j, 2), CDF.FSlope, 1)
+            LifeExistA = LogCAE_NP(SCI0, RCon(2), PCC_Stress(j, 2), CDF.FSlope, 1)
 
             Next_y = LogCAE_NP(SCIB, RCon(2), PCC_Stress(j, 2), CDF.FSlope, 1)
 
