@@ -78,7 +78,7 @@ Module modDesignFlex
         Dim K As Short, NstrIteration As Short, Outcome As Short
         Dim CDFMAXLast As Single, CDFMAXNew As Single
         Dim Overflow As Boolean, ResetInput As Boolean
-        Dim EcSave(80) As Double, TTcSave(80) As Double
+        Dim CDFtableSave(80) As Double, CDFacrftMaxSave(80) As Double
         Dim ThickNew As Single, Err As Single, ErrLog As Single, DDTHICK As Single
 
         System.Diagnostics.Debug.WriteLine("___LeafDesignFlex___")
@@ -114,8 +114,8 @@ Module modDesignFlex
                 ThickNew = Life
                 CDFMAXLast = CDFMAXNew
                 For K = 1 To NAC
-                    EcSave(K) = jobCDFtable(ISect, K)
-                    TTcSave(K) = jobCDFacrftMaxtable(ISect, K)
+                    CDFtableSave(K) = jobCDFtable(ISect, K)
+                    CDFacrftMaxSave(K) = jobCDFacrftMaxtable(ISect, K)
                 Next K
                 For K = 1 To NAC + 1
                     For I As Short = 1 To 41
@@ -148,8 +148,8 @@ Module modDesignFlex
                 If DesigningStr = False Or gUserInterrupted Then Exit Sub
                 If AircraftLifeCDFvsDesignLife Then
                     For K = 1 To NAC
-                        jobCDFtable(ISect, K) = EcSave(K)
-                        jobCDFacrftMaxtable(ISect, K) = TTcSave(K)
+                        jobCDFtable(ISect, K) = CDFtableSave(K)
+                        jobCDFacrftMaxtable(ISect, K) = CDFacrftMaxSave(K)
                     Next K
                 End If
                 FlexAsphaltCDF()

@@ -14,7 +14,7 @@ Module modDesignRigid_Adj
         Dim CDFMAXLast As Single, CDFMAXNew As Single
         Dim ResetCDFMAXLast As Boolean
         Dim StressResponse(,) As Double
-        Dim EcSave(80) As Double, TTcSave(80) As Double
+        Dim CDFtableSave(80) As Double, CDFacrftMaxSave(80) As Double
         Dim ResetInput As Boolean, NstrIteration As Short, ThickNew As Single
         Dim LastCDFU As Single
         '****************************************************************
@@ -102,8 +102,8 @@ Module modDesignRigid_Adj
                     ' The per-aircraft CDF tables are saved before the repeated CDF calls below
                     ' overwrite them. They are put back only when AircraftLifeCDFvsDesignLife is
                     ' set.
-                    EcSave(K) = jobCDFtable(ISect, K)
-                    TTcSave(K) = jobCDFacrftMaxtable(ISect, K)
+                    CDFtableSave(K) = jobCDFtable(ISect, K)
+                    CDFacrftMaxSave(K) = jobCDFacrftMaxtable(ISect, K)
                 Next
                 '**** END OF INITIAL VARIABLE SECTION ****
 
@@ -163,8 +163,8 @@ Module modDesignRigid_Adj
                 If AircraftLifeCDFvsDesignLife Then
                     '**** RESTORE DUMMY VARIABLES TO ORIGINAL VALUES ****
                     For K = 1 To NAC
-                        jobCDFtable(ISect, K) = EcSave(K)
-                        jobCDFacrftMaxtable(ISect, K) = TTcSave(K)
+                        jobCDFtable(ISect, K) = CDFtableSave(K)
+                        jobCDFacrftMaxtable(ISect, K) = CDFacrftMaxSave(K)
                     Next K
                     '**** END OF RESTORE DUMMY VARIABLES SECTION ****
                 End If
