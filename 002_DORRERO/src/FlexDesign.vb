@@ -79,7 +79,7 @@ Module modDesignFlex
         Dim CDFMAXLast As Single, CDFMAXNew As Single
         Dim Overflow As Boolean, ResetInput As Boolean
         Dim CDFtableSave(80) As Double, CDFacrftMaxSave(80) As Double
-        Dim ThickNew As Single, Err As Single, ErrLog As Single, DDTHICK As Single
+        Dim LifeLast As Single, Err As Single, ErrLog As Single, DDTHICK As Single
 
         System.Diagnostics.Debug.WriteLine("___LeafDesignFlex___")
         Beeped = False
@@ -110,8 +110,8 @@ Module modDesignFlex
 
             If LifeComputation Then
                 ' Secant on years from (Life, CDF at the design traffic) and 1.1 * Life, as the rigid
-                ' life runs do. ThickNew holds the previous life estimate.
-                ThickNew = Life
+                ' life runs do. LifeLast holds the previous life estimate.
+                LifeLast = Life
                 CDFMAXLast = CDFMAXNew
                 For K = 1 To NAC
                     CDFtableSave(K) = jobCDFtable(ISect, K)
@@ -133,15 +133,15 @@ Module modDesignFlex
                         If Not BatchMode Then Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Computing Life")
                         Exit Do
                     End If
-                    If ThickNew < 0.0001 Then
-                        ThickNew = 0
+                    If LifeLast < 0.0001 Then
+                        LifeLast = 0
                         LifeStr = 0
                         Exit Do
                     End If
-                    Err = (1 - CDFMAXLast) * (LifeStr - ThickNew) / (CDFMAXNew - CDFMAXLast)
+                    Err = (1 - CDFMAXLast) * (LifeStr - LifeLast) / (CDFMAXNew - CDFMAXLast)
                     Temp = LifeStr
-                    LifeStr = ThickNew + Err
-                    ThickNew = Temp
+                    LifeStr = LifeLast + Err
+                    LifeLast = Temp
                     CDFMAXLast = CDFMAXNew
                     NstrIteration = NstrIteration + 1
                 Loop Until Math.Abs(CDFMAXLast - 1) < 0.01 Or NstrIteration > 100 Or DesigningStr = False

@@ -15,7 +15,7 @@ Module modDesignRigid_Adj
         Dim ResetCDFMAXLast As Boolean
         Dim StressResponse(,) As Double
         Dim CDFtableSave(80) As Double, CDFacrftMaxSave(80) As Double
-        Dim ResetInput As Boolean, NstrIteration As Short, ThickNew As Single
+        Dim ResetInput As Boolean, NstrIteration As Short, LifeLast As Single
         Dim LastCDFU As Single
         '****************************************************************
         Dim Err As Single, ErrLog As Single, DDTHICK As Single
@@ -90,9 +90,9 @@ Module modDesignRigid_Adj
             ' Life branch. The thickness stays fixed and a secant search on years finds where the
             ' maximum CDF equals 1.
             If LifeComputation Then
-                ' From here ThickNew holds the previous life estimate, not a thickness. The first
-                ' point of the secant is (Life, CDF at the design traffic).
-                ThickNew = Life
+                ' LifeLast holds the previous life estimate. The first point of the secant is (Life,
+                ' CDF at the design traffic).
+                LifeLast = Life
                 CDFPic = CDFMAXNew
                 CDFMAXLast = CDFMAXNew
                 LastCDFU = PcntCDFU
@@ -141,20 +141,20 @@ Module modDesignRigid_Adj
                     End If
 
                     ' A previous life estimate near zero ends the search with a life of 0.
-                    If ThickNew < 0.0001 Then
-                        ThickNew = 0
+                    If LifeLast < 0.0001 Then
+                        LifeLast = 0
                         LifeStr = 0
                         Exit Do
                     End If
 
                     '* Linear interpolation.
-                    Err = (1 - CDFMAXLast) * (LifeStr - ThickNew) / (CDFMAXNew - CDFMAXLast)
+                    Err = (1 - CDFMAXLast) * (LifeStr - LifeLast) / (CDFMAXNew - CDFMAXLast)
                     ' Secant step toward CDF = 1. Example: 20 years gives CDF 0.8 and 22 years
                     ' gives CDF 1.1, so Err = 0.2 * 2 / 0.3 = 1.33 and the new life is 21.33.
                     ' Previous-point values shift down one slot.
                     Temp = LifeStr
-                    LifeStr = ThickNew + Err
-                    ThickNew = Temp
+                    LifeStr = LifeLast + Err
+                    LifeLast = Temp
                     CDFMAXLast = CDFMAXNew
                 Loop Until Math.Abs(CDFMAXLast - 1) < 0.01
                 'Restore LastCDFU
