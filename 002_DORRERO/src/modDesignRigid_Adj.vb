@@ -548,7 +548,7 @@ Module modDesignRigid_Adj
     ''' factor.
     ''' </summary>
     Sub LeafInteriorToEdge_Adj(ByRef IA As Short, ByRef GearLoadType As String, ByRef ACTT As Double, ByRef HorizStress As Single)
-        Dim lplus As Short
+        Dim IL As Short
         Dim FactorH As Single, Edelta As Single
         ' Example: modulus 15000 gives Edelta 15 and a base factor of 1.048 + 0.1984 - 0.0405 =
         ' 1.2059.
@@ -556,9 +556,9 @@ Module modDesignRigid_Adj
         Edelta = Edelta / 1000
         '*** Load adjustment factor for free edge stress vs interior stress
         FactorH = 1.048 + Edelta * 0.013227 - Edelta * Edelta * 0.00018004
-        ' lplus is set only for rows up to NAC. Extra rows carry load type F or N, so the
-        ' AC(lplus) lookup in the D/HB branch only happens for rows where lplus is set.
-        If IA <= NAC Then lplus = LibIndex(IA)
+        ' IL is set only for rows up to NAC. Extra rows carry load type F or N, so the
+        ' AC(IL) lookup in the D/HB branch only happens for rows where IL is set.
+        If IA <= NAC Then IL = LibIndex(IA)
         If GearLoadType = "F" Or GearLoadType = "J" Or GearLoadType = "H" Then
             ' Linear in ACTT. For example, ACTT 50 gives 1.385 - 0.355 = 1.03.
             FactorH = FactorH * (1.385 - (0.0071 * ACTT))
@@ -568,7 +568,7 @@ Module modDesignRigid_Adj
             ' Matches on the first 8 characters of the name and on "Belly" found from the 4th
             ' character, ignoring case. Those gears use the F-type factor instead of the
             ' dual-tandem factor.
-            If (Mid$(AC(lplus).libACName, 1, 8) = "A340-500" Or Mid$(AC(lplus).libACName, 1, 8) = "A340-600") And InStr(4, AC(lplus).libACName, "Belly", vbTextCompare) > 0 Then
+            If (Mid$(AC(IL).libACName, 1, 8) = "A340-500" Or Mid$(AC(IL).libACName, 1, 8) = "A340-600") And InStr(4, AC(IL).libACName, "Belly", vbTextCompare) > 0 Then
                 FactorH = FactorH * (1.385 - 0.0071 * ACTT)
             Else
                 FactorH = FactorH * (1.303 - Edelta * 0.00524 + Edelta * Edelta * 0.00006516)
