@@ -688,12 +688,12 @@ Module modDesignRigid_Adj
             Debug.WriteLine("Th2 = " & CStr(NewLifeThick) & "  tth2=" & CStr(Thick2min) & CStr(OverlayLife) & CStr(Life))
             ' Life is within LifeError of the design life, so the current thickness is accepted.
             If Math.Abs(CurrentLife) < LifeError Then
-                GoTo Label100
+                GoTo SetThickness
             End If
             ' After more than 12 analyses the last evaluated thickness is accepted.
             If NstrIterations > 12 Then
                 '*****************************************************************
-                GoTo Label100  '******This is a way of jumping out of the whole overlay design loop when the thickness of top layer is at its lower limit*****
+                GoTo SetThickness  '******This is a way of jumping out of the whole overlay design loop when the thickness of top layer is at its lower limit*****
                 '*****************************************************************
             End If
 
@@ -705,7 +705,7 @@ Module modDesignRigid_Adj
                     'Then thickness of top layer at its minimum is checked
                     If Not (NstrIterations = 0 And Math.Abs(Thick(1) - ThickOverlayBegin) < 0.1) Then
                         ThickOverlayFinal = Thick(1)
-                        GoTo Label102
+                        GoTo Converged
                     End If
                 End If
                 ' Ijk nonzero means a bracket already exists. The new point replaces its upper
@@ -743,9 +743,9 @@ Module modDesignRigid_Adj
                         ' At the minimum with life still too long, that thickness is kept.
                         If NewLifeThick = Thick2min And OverlayLife > Life Then
                             'Then thickness of top layer at its minimum is checked
-                            GoTo Label100
+                            GoTo SetThickness
                         ElseIf NintervalTotalTime > 9 Then
-                            GoTo Label101  '******This is a way of jumping out of this time interval loop when still cannot find thickness for life that is less than or equal to required design life
+                            GoTo NotConverged  '******This is a way of jumping out of this time interval loop when still cannot find thickness for life that is less than or equal to required design life
                         End If
                     Loop Until CurrentLife < 0
                     ' The bracket is now [NewLifeThick with life short, S1 with life long], with
@@ -758,7 +758,7 @@ Module modDesignRigid_Adj
                 LastLifeDiff = CurrentLife
                 If Math.Abs(CurrentLife) < LifeError Then
                     ThickOverlayFinal = Thick(1)
-                    GoTo Label102
+                    GoTo Converged
                 End If
                 If Ijk <> 0 Then
                     ThickOverlayBegin = Thick(1)
@@ -785,7 +785,7 @@ Module modDesignRigid_Adj
                         frmStructure.DefInstance.DrawStructure()
                         frmStructure.DefInstance.picStructure.Refresh()
                         If NintervalTotalTime > 9 Then
-                            GoTo Label101  '******This is a way of jumping out of this time interval loop when still cannot find thickness for life that is larger than required design life
+                            GoTo NotConverged  '******This is a way of jumping out of this time interval loop when still cannot find thickness for life that is larger than required design life
                         End If
                     Loop Until CurrentLife > 0
                     ' Same bracket, found by stepping up from a thickness with too short a life.
@@ -801,7 +801,7 @@ Module modDesignRigid_Adj
             Call Interpolation(ThickOverlayBegin, ThickNewMax, Lroot, Lnew, Thick(1))
         Loop
 ' The 9 in the message matches the step limit used in both stepping loops.
-Label101:
+NotConverged:
         '********** RxR *************
         System.Diagnostics.Debug.WriteLine("The design has not converged after Ncontrol iterations")
         S = "The design has not converged after" + NL
@@ -810,11 +810,11 @@ Label101:
         '****************************************************************
         Exit Sub
 
-Label100:
+SetThickness:
         ThickOverlayFinal = NewLifeThick
         'Calculate the final life required.
 
-Label102:
+Converged:
         OverlayLife = T1min + T2min
         S = LayerType(LCode(1))                        'Right now the CDF overlay algorithm does NOT terminate later than the design life, 07/26/2001
         '******************************* RXR *************************************
@@ -1039,7 +1039,7 @@ Label102:
                     Debug.WriteLine("CurCDF = " & CStr(CDFCON2))
                     ' CDF crossed 1 inside this band. The remaining time is found from the damage
                     ' left after LastTT.
-                    If CDFCON2 > 1 Then GoTo Label1
+                    If CDFCON2 > 1 Then GoTo CDFPastOne
                     LastCDF = CDFCON2
                     LastTT = CurTT
                     LastSCI = CurSCI
@@ -1101,7 +1101,7 @@ Label102:
                         End If
                     Next J
                 Loop
-Label1:
+CDFPastOne:
                 ' Total overlay life is the whole bands already used plus the part-band time
                 ' TermE.
                 LifeExist(TermE, LastCDF * 100, CaEqual)
