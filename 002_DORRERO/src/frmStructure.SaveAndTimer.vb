@@ -4,7 +4,7 @@ Imports Microsoft.VisualBasic.Compatibility
 Partial Friend Class frmStructure
 	Inherits System.Windows.Forms.Form
 	
-    Private l As Boolean
+    Private ETimeRunning As Boolean
 
     Private Sub QuerySave(ByRef YNC As Short)
         Try
@@ -110,7 +110,7 @@ Partial Friend Class frmStructure
             If (ETimeMessage = "ETimeStart") Then
                 ' Timer Tick Started at ETimeMessage
                 ETimeMessage = ""
-                l = True
+                ETimeRunning = True
                 StartTime = 0.1
                 S = VB6.Format(StartTime, "hh:mm:ss")
                 ETimeMsgState = "Design Running"
@@ -143,11 +143,11 @@ Partial Friend Class frmStructure
                 ' shows as 2.50.
                 lblStatusCaption = lblStatusCaption + "; " + LPad(5, VB6.Format(RunTimeSelected / 1000.0F, "0.00"))
                 lblStatus.Text = lblStatusCaption
-                ' Clearing l stops the elapsed-time branch until the next start message.
-                l = False
+                ' Clearing ETimeRunning stops the elapsed-time branch until the next start message.
+                ETimeRunning = False
                 Call tmrElapsedSet(False)
 
-            ElseIf l Then
+            ElseIf ETimeRunning Then
                 ' Execute Elpased Time every second.
                 S = VB6.Format(Date.FromOADate(TimeOfDay.ToOADate - StartTime), "hh:mm:ss")
                 ' The label is only redrawn when the shown second changes, not on every tick.
