@@ -8,7 +8,7 @@ Partial Friend Class frmStructure
 
         Try
 
-            Dim i As Short, LayerCodeTemp As Short, ii As Short
+            Dim i As Short, LayerNo As Short, ii As Short
             Dim XPos As Single, YPos As Single
 
             ' This handler also runs outside the demonstration, whenever the window is activated.
@@ -125,12 +125,12 @@ Partial Friend Class frmStructure
             Delay()
             ' NPLayers - 1 is the layer just above the subgrade. The yBox arrays must already hold
             ' that layer's drawn bounds.
-            LayerCodeTemp = NPLayers - 1
+            LayerNo = NPLayers - 1
             ' A click is simulated at the centre of the layer's modulus cell. For example, a top
             ' of 100 and a bottom of 140 give a YPos of 120. MouseEventArgs takes whole-number
             ' coordinates, so with Option Strict Off a Single such as 120.5 is rounded to even,
             ' giving 120.
-            YPos = yBoxTop(LayerCodeTemp) + (yBoxBottom(LayerCodeTemp) - yBoxTop(LayerCodeTemp)) * 0.5
+            YPos = yBoxTop(LayerNo) + (yBoxBottom(LayerNo) - yBoxTop(LayerNo)) * 0.5
             ' One modulus column is shared by every layer, unlike the material cell, whose bounds
             ' are kept per layer.
             XPos = xLeftMod + (xRightMod - xLeftMod) * 0.5
@@ -148,16 +148,16 @@ Partial Friend Class frmStructure
             DemoMsg(S, "Selecting a Layer Type Designation")
             Me.Refresh()
             If DemoState = False Then GoTo BypassDemo2
-            LayerCodeTemp = NPLayers - 1
+            LayerNo = NPLayers - 1
             ' The layer code is saved here and put back after the simulated type change, and the
             ' structure is redrawn. This way the demonstration leaves the layer type as it was.
-            i = LCode(LayerCodeTemp)
-            YPos = yBoxTop(LayerCodeTemp) + (yBoxBottom(LayerCodeTemp) - yBoxTop(LayerCodeTemp)) * 0.5
-            XPos = xLeftMat(LayerCodeTemp) + (xRightMat(LayerCodeTemp) - xLeftMat(LayerCodeTemp)) * 0.5
+            i = LCode(LayerNo)
+            YPos = yBoxTop(LayerNo) + (yBoxBottom(LayerNo) - yBoxTop(LayerNo)) * 0.5
+            XPos = xLeftMat(LayerNo) + (xRightMat(LayerNo) - xLeftMat(LayerNo)) * 0.5
             picStructure_MouseDown(picStructure, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 0, XPos, YPos, 0.0!))
             Me.Refresh()
             Delay()
-            LCode(LayerCodeTemp) = i
+            LCode(LayerNo) = i
             DrawStructure()
             ' The add-layer step is shown only when the list holds more than one structure.
             If lstStrFiles.Items.Count > 1 Then
