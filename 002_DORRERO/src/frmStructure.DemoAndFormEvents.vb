@@ -439,7 +439,7 @@ BypassDemo2:
     End Sub
     ''' <summary>
     ''' Closing is cancelled in two cases: a design is running (DesigningStr), or QuerySave returns
-    ''' 2 in Action. The Cancel flag is written to eventArgs only at the end. If an exception is
+    ''' vbCancel in Action. The Cancel flag is written to eventArgs only at the end. If an exception is
     ''' raised before that, eventArgs.Cancel keeps its incoming value, which is False unless another
     ''' handler changed it, and the window closes.
     ''' </summary>
@@ -465,9 +465,9 @@ BypassDemo2:
                 Cancel = True
             Else
                 QuerySave(Action)
-                ' Only an Action of 2 keeps the window open; any other value lets the close go
+                ' Only an Action of vbCancel keeps the window open; any other value lets the close go
                 ' ahead.
-                If Action = 2 Then Cancel = True
+                If Action = vbCancel Then Cancel = True
             End If
 
             eventArgs.Cancel = Cancel

@@ -65,9 +65,9 @@ Partial Friend Class frmStructure
 
                     QuerySave(SaveAnswer)
                 End If
-                ' An answer of 2 keeps the current section. SaveAnswer stays 0 when no query was
+                ' An answer of vbCancel keeps the current section. SaveAnswer stays 0 when no query was
                 ' made, so batch runs and running designs always switch.
-                If SaveAnswer <> 2 Then
+                If SaveAnswer <> vbCancel Then
 
                     ' ISect is 1-based and the list index is 0-based, so index 0 is section 1.
                     FEDFAA1.ISect = lstStrFiles.SelectedIndex + 1
