@@ -398,7 +398,7 @@ BypassDemo2:
             chkOptions(2).Visible = chkStrOptionsFlag And chkStrOptionsActive(2)
             chkOptions(2).Visible = False
             ' The Short value maps directly onto CheckState: 0 is Unchecked and 1 is Checked.
-            chkOptions(2).CheckState = CShort(RunJuleaDLL)
+            chkOptions(2).CheckState = RunJuleaDLL
             chkOptions(2).SendToBack()
             chkStrOptionsActive(3) = True
             chkOptions(3).Visible = chkStrOptionsFlag And chkStrOptionsActive(3)
@@ -411,14 +411,14 @@ BypassDemo2:
             VariablePoissons = 0
             chkStrOptionsActive(4) = False
             chkOptions(4).Visible = chkStrOptionsFlag And chkStrOptionsActive(4)
-            chkOptions(4).CheckState = CShort(VariablePoissons)
+            chkOptions(4).CheckState = VariablePoissons
             chkOptions(4).SendToBack()
             ' The straight-line model is always forced on here. Its inactive box is therefore
             ' Checked but never shown.
             StraightLineModel = 1
             chkStrOptionsActive(5) = False
             chkOptions(5).Visible = chkStrOptionsFlag And chkStrOptionsActive(5)
-            chkOptions(5).CheckState = CShort(StraightLineModel)
+            chkOptions(5).CheckState = StraightLineModel
             chkOptions(5).SendToBack()
             chkStrOptionsActive(6) = True
             chkOptions(6).Visible = chkStrOptionsFlag And chkStrOptionsActive(6)
