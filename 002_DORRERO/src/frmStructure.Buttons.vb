@@ -195,7 +195,7 @@ Partial Friend Class frmStructure
 	''' Holds the first layer code from the start of a modify session, so the end of the session can
 	''' tell whether it changed.
 	''' </summary>
-	Dim q As Short
+	Dim FirstLCodeAtModify As Short
 	Private Sub cmdModifyStr_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdModifyStr.Click
 		Dim AbortModify As Boolean
 		Try
@@ -231,7 +231,7 @@ Partial Friend Class frmStructure
 				cmdBack.Enabled = False
 				cmdAircraft.Enabled = False
 				cmdLife.Enabled = False
-				q = LCode(1)
+				FirstLCodeAtModify = LCode(1)
 				lblStatus.Text = "Modifying" & NL & "Structure"
 			Else
 				' If the check fails, the form stays in modify mode with the other controls still
@@ -252,7 +252,7 @@ Partial Friend Class frmStructure
 				
 				' The iteration layer is reset only when the first layer code changed during the
 				' session; otherwise the user's choice is kept.
-				If q <> LCode(1) Then
+				If FirstLCodeAtModify <> LCode(1) Then
 					If DesignType = 1 Then 'Rigid Overlay
 						' A rigid overlay iterates on the layer just above the bottom one.
 						IterLayerChosen = NPLayers - 1
