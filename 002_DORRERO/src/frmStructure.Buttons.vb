@@ -90,10 +90,10 @@ Partial Friend Class frmStructure
 					FileOpen(9, "Time" & FEDFAA1.JobName & ".txt", OpenMode.Append)
 					FEDFAA1.tdiff = DateDiff(DateInterval.Second, DateStart, Now)
 					' Splits the total seconds into hh:mm:ss, e.g. 3725 s gives 1, 2 and 5.
-					Dim one As Long = FEDFAA1.tdiff \ 3600
-					Dim two As Long = (FEDFAA1.tdiff - (one * 3600)) \ 60
-					Dim three As Long = ((FEDFAA1.tdiff - (one * 3600) - (two * 60)) Mod 3600)
-					Dim Message As String = FEDFAA1.LPad(6, VB6.Format(one, "##,#00")) & ":" & VB6.Format(two, "00") & ":" & VB6.Format(three, "00")
+					Dim Hours As Long = FEDFAA1.tdiff \ 3600
+					Dim Minutes As Long = (FEDFAA1.tdiff - (Hours * 3600)) \ 60
+					Dim Seconds As Long = ((FEDFAA1.tdiff - (Hours * 3600) - (Minutes * 60)) Mod 3600)
+					Dim Message As String = FEDFAA1.LPad(6, VB6.Format(Hours, "##,#00")) & ":" & VB6.Format(Minutes, "00") & ":" & VB6.Format(Seconds, "00")
 					PrintLine(9, "Batch Execution Time (hh:mm:ss)  " & Message)
 					FileClose(9)
 					Dim file As Integer = FreeFile()
