@@ -16,7 +16,7 @@ Partial Friend Class frmStructure
 			
 			PromptStr = ToolTip1.GetToolTip(lblStatus)
 			ToolTip1.SetToolTip(lblStatus, "Elapsed Time, hh:mm:ss")
-			Dim DateStart, DateEnd As Date
+			Dim DateStart, DateSectStart As Date
 			DateStart = Now
 			
 			If CDF.BatchMode Then
@@ -30,7 +30,7 @@ Partial Friend Class frmStructure
 				For i = OriginalSelIndex To lstStrFiles.Items.Count - 1
 					' Marks the start of this section's run; the elapsed seconds written to the
 					' Time and Thick files are measured from here.
-					DateEnd = Now 'Do not remove this line. It is used in printing times.
+					DateSectStart = Now 'Do not remove this line. It is used in printing times.
 					lstStrFiles.SelectedIndex = i 'Fires frmStructure.SelectIndexChanged unless DesignStr = called directly
 					'Below is the portion of cmdAddDelete_Click that calls the design procedure when users clicks Design Structure button.
 					cmdAddDelete_Click(eventSender, eventArgs)
@@ -61,7 +61,7 @@ Partial Friend Class frmStructure
 										FEDFAA1.LPad(9, FEDFAA1.SectName) & _
 										FEDFAA1.LPad(12, VB6.Format(FEDFAA1.gCDF(AC), "##,##0.00000")))
 						Next AC
-						FEDFAA1.tdiff = DateDiff(DateInterval.Second, DateEnd, Now)
+						FEDFAA1.tdiff = DateDiff(DateInterval.Second, DateSectStart, Now)
 						PrintLine(9, StrDup(103, "-"))
 						If FEDFAA1.OverlayRigOnRig Then
 							CoverMessage = "  OverlayLife: " & FEDFAA1.LPad(8, VB6.Format(FEDFAA1.OverlayLife, "#,##0.000"))
