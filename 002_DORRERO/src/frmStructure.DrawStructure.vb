@@ -55,7 +55,7 @@ Partial Friend Class frmStructure
 		Dim FillBrush As New System.Drawing.SolidBrush(System.Drawing.Color.Black)
 		Dim CrossBrush As New System.Drawing.Drawing2D.HatchBrush(System.Drawing.Drawing2D.HatchStyle.DiagonalCross, System.Drawing.Color.Black, System.Drawing.Color.FromArgb(252, 255, 191))
 		Dim sgFormat As New System.Drawing.StringFormat()
-		Dim YBuffer As Single = 5
+		Dim XBuffer As Single = 5
 		
 		Try
 			
@@ -135,11 +135,11 @@ Partial Friend Class frmStructure
 				' xRightLife first holds the box width, because FillRectangle takes a width, and
 				' only becomes the right edge below. yBottomLife holds a height, not a bottom
 				' coordinate.
-				xLeftLife = xValue + YBuffer + Gr1.MeasureString(S2, LabelFont).Width
+				xLeftLife = xValue + XBuffer + Gr1.MeasureString(S2, LabelFont).Width
 				
 				S2 = " Des. Life = " & VB6.Format(Life, "0") & " "
 				yTopLife = yValue
-				xRightLife = Gr1.MeasureString(S2, LabelFont).Width + YBuffer
+				xRightLife = Gr1.MeasureString(S2, LabelFont).Width + XBuffer
 				
 				'*** Compute height of rectangle
 				yBottomLife = Gr1.MeasureString(S2, LabelFont).Height
@@ -177,13 +177,13 @@ Partial Friend Class frmStructure
 					
 					xLeftPcntCDFU = xRightSCIB + Space
 					S2 = " %CDFU = " & VB6.Format(LifeExistPCC, "0") & " "
-					' The right edge includes YBuffer, to match the width drawn below.
-					xRightPcntCDFU = xLeftPcntCDFU + Gr1.MeasureString(S2, LabelFont).Width + YBuffer
+					' The right edge includes XBuffer, to match the width drawn below.
+					xRightPcntCDFU = xLeftPcntCDFU + Gr1.MeasureString(S2, LabelFont).Width + XBuffer
 					yBottomPcntCDFU = yBottomLife
 					yTopPcntCDFU = yTopLife
 					
-					Gr1.FillRectangle(Brushes.White, xLeftPcntCDFU, yTopPcntCDFU, Gr1.MeasureString(S2, LabelFont).Width + YBuffer, yBottomPcntCDFU)
-					Gr1.DrawRectangle(Pen1, xLeftPcntCDFU, yTopPcntCDFU, Gr1.MeasureString(S2, LabelFont).Width + YBuffer, yBottomPcntCDFU)
+					Gr1.FillRectangle(Brushes.White, xLeftPcntCDFU, yTopPcntCDFU, Gr1.MeasureString(S2, LabelFont).Width + XBuffer, yBottomPcntCDFU)
+					Gr1.DrawRectangle(Pen1, xLeftPcntCDFU, yTopPcntCDFU, Gr1.MeasureString(S2, LabelFont).Width + XBuffer, yBottomPcntCDFU)
 					Gr1.DrawString(S2, LabelFont, FillBrush, xLeftPcntCDFU, yTopPcntCDFU)
 					
 				End If
