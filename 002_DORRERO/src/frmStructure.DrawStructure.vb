@@ -35,7 +35,7 @@ Partial Friend Class frmStructure
 		Dim MinBoxHeight As Single
 		Dim BoxHeight, Space, Width, Width2 As Single
 		Dim BkColor As System.Drawing.Color
-		Dim brushWhite As System.Drawing.Brush
+		Dim PenBrush As System.Drawing.Brush
 		Dim FontSize2 As Object
 		Dim SubgradeFraction As Single
 		Dim LabelHeight As Single
@@ -67,7 +67,7 @@ Partial Friend Class frmStructure
 				
 				BkColor = .BackColor
 				Gr1.Clear(BkColor)
-				brushWhite = Pen1.Brush
+				PenBrush = Pen1.Brush
 				
 				'***** arrange picture box coordinates *****
 				
