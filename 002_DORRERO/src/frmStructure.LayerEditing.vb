@@ -8,7 +8,7 @@ Partial Friend Class frmStructure
     Private Sub picStructure_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picStructure.MouseDown
       Dim IsControlPt, IsModulus As Boolean
       Dim OldLayerCode As Short
-      Dim ShiftKey As Long = &H100000
+      Dim LeftButton As Long = Windows.Forms.MouseButtons.Left
       Dim AltPress As Long = &H200000
       Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000 'SHIFT key
       Dim Alt As Short = &H10 'ALT key
@@ -25,9 +25,8 @@ Partial Friend Class frmStructure
       Try
          IsControlPt = False
 
-         ' &H100000 is the value of MouseButtons.Left, so a double click is ignored unless the
-         ' press before it was also the left button.
-         If ((MouseButt <> ShiftKey) And (e.Clicks = 2)) Then
+         ' A double click is ignored unless the press before it was also the left button.
+         If ((MouseButt <> LeftButton) And (e.Clicks = 2)) Then
             Exit Try 'for double click
          End If
          ' Recorded before the right-button and other-button exits so that the next double-click
