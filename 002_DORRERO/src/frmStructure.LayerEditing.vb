@@ -6,7 +6,7 @@ Partial Friend Class frmStructure
     'added to handle clicks to the layer type and layer thickness
 
     Private Sub picStructure_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picStructure.MouseDown
-      Dim IsControlPt, IsModulus As Boolean
+      Dim IsControlPt, DisplayOnly As Boolean
       Dim OldLayerCode As Short
       Dim LeftButton As Long = Windows.Forms.MouseButtons.Left
       Dim AltPress As Long = &H200000
@@ -381,7 +381,7 @@ Partial Friend Class frmStructure
             SS = LayerType(OldLayerCode)
             ' True means the modulus is display-only. Only the PCC and variable-range branches
             ' clear it and prompt for input.
-            IsModulus = True
+            DisplayOnly = True
             If (SS = "Asphalt") Or (SS = "AC Overlay") Then
                S = "The modulus of " & SS & " layers is fixed at " & NL
                S = S & VB6.Format(DefaultModulus(OldLayerCode) * UnitsOut.psiMPa, UnitsOut.psiMPaFormat)
@@ -397,7 +397,7 @@ Partial Friend Class frmStructure
                S = S & "of the sublayer modulus values."
                Ret = MsgBoxDQ(S, 0, SS & " Layer Modulus")
             ElseIf (RCon(ILayer) > 0) Then
-               IsModulus = False
+               DisplayOnly = False
                S = "The modulus of PCC layers is fixed at "
                S = S & VB6.Format(DefaultModulus(OldLayerCode) * UnitsOut.psiMPa, UnitsOut.psiMPaFormat)
                S = S & " " & UnitsOut.psiMPaName & "." & NL2
@@ -415,7 +415,7 @@ Partial Friend Class frmStructure
                S = S & " " & UnitsOut.psiMPaName & " and cannot be changed."
                Ret = MsgBoxDQ(S, 0, SS & " Layer Modulus")
             Else
-               IsModulus = False
+               DisplayOnly = False
                S = SS & " layer modulus values can be set in the range "
                S = S & VB6.Format(ModulusMin(OldLayerCode) * UnitsOut.psiMPa, UnitsOut.psiMPaFormat) & " to "
                S = S & VB6.Format(ModulusMax(OldLayerCode) * UnitsOut.psiMPa, UnitsOut.psiMPaFormat)
@@ -425,7 +425,7 @@ Partial Friend Class frmStructure
                SS = SS & " Layer Modulus"
             End If
 
-            If Not IsModulus Then
+            If Not DisplayOnly Then
                If GetInputSingle(S, SS, SVS) Then
                   ' Temp keeps the sign of the entry while SVS takes its magnitude, and both are
                   ' converted to psi.
