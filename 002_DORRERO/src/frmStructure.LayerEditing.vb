@@ -433,11 +433,11 @@ Partial Friend Class frmStructure
                   SVS = CType(Math.Abs(SVS) / UnitsOut.psiMPa, Single)
                   If RCon(ILayer) > 0 Then
                      If (IsControlPt And (Temp < 0)) Then
-                        Temp = CType(Math.Abs(Temp), Single)
+                        Temp = Math.Abs(Temp)
                         'now we know the value entered was in psi (not flex strength), check if possible
                         If (ModulusMin(OldLayerCode) <= Temp) And (Temp <= ModulusMax(OldLayerCode)) Then
                            'the value entered was in fact modulus value within range.
-                           Modulus(ILayer) = CType(Temp, Single)
+                           Modulus(ILayer) = Temp
                         Else
                            S = "The modulus value entered is outside the allowed range." & NL2
                            S = S & "The default value of "
@@ -456,14 +456,14 @@ Partial Friend Class frmStructure
                            S = S & VB6.Format(DefaultRCON * UnitsOut.psiMPa, UnitsOut.psiMPaFormat)
                            S = S & " " & UnitsOut.psiMPaName & " will be selected."
                            Ret = MsgBoxDQ(S, 0, "Incorrect Data Entry")
-                           SVS = CType(DefaultRCON, Single)
+                           SVS = DefaultRCON
                         End If
                         RCon(ILayer) = SVS
                      End If
                   Else
                      ' An out-of-range modulus is replaced by the material default, not clamped.
                      If ModulusMin(OldLayerCode) <= SVS And SVS <= ModulusMax(OldLayerCode) Then
-                        Modulus(ILayer) = CType(SVS, Single)
+                        Modulus(ILayer) = SVS
                      Else
                         'The value was outside the range
                         S = "The modulus value entered is outside the allowed range." & NL2
@@ -471,7 +471,7 @@ Partial Friend Class frmStructure
                         S = S & VB6.Format(DefaultModulus(OldLayerCode) * UnitsOut.psiMPa, UnitsOut.psiMPaFormat)
                         S = S & " " & UnitsOut.psiMPaName & " will be selected."
                         Ret = MsgBoxDQ(S, 0, "Incorrect Data Entry")
-                        Modulus(ILayer) = CType(DefaultModulus(OldLayerCode), Single)
+                        Modulus(ILayer) = DefaultModulus(OldLayerCode)
                      End If
                   End If
                   ' A modulus entered for the subgrade also recomputes k or CBR so that both stay
