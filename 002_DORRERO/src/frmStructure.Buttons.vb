@@ -257,7 +257,7 @@ Partial Friend Class frmStructure
 						' A rigid overlay iterates on the layer just above the bottom one.
 						IterLayerChosen = NPLayers - 1
 						'Rigid Overlay does not work with Multi-iterations.
-					ElseIf DesignType = 10 Or DesignType = 3 Then 'Flexible Bottom Layer
+					ElseIf DesignType = ePCC Or DesignType = 3 Then 'Flexible Bottom Layer
 						IterLayerChosen = 1
 						'Flexible Bottom Layer does not work with Multi-iterations.
 					Else

@@ -77,7 +77,7 @@ Partial Friend Class frmStructure
                     If DesignType = 1 Then
                         '        Flex pave overlaid by CC or AC
                         IterLayerChosen = NPLayers - 1
-                    ElseIf DesignType = 10 Or DesignType = 3 Then
+                    ElseIf DesignType = ePCC Or DesignType = 3 Then
                         '        Flex pave overlaid by PCC
                         '        1st layer is AC or PCC
                         IterLayerChosen = 1
@@ -274,7 +274,7 @@ Partial Friend Class frmStructure
                     LeafDesignFlexOFlex() ' this works
 
 
-                ElseIf DesignType = 10 Then
+                ElseIf DesignType = ePCC Then
                     '       T515-PCC overlay over AC or PCC
                     '       1st layer or new PCC or existing PCC
                     '       Next layers could be AC or PCC

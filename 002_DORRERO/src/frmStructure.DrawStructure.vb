@@ -368,7 +368,7 @@ Partial Friend Class frmStructure
 					If Index <> NPLayers Then
 						S1 = VB6.Format(Thick(Index) * UnitsOut.inch, UnitsOut.inchFormat)
 					Else
-						If DesignType = 10 Or DesignType = 3 Or OverlayRigOnRig Then
+						If DesignType = ePCC Or DesignType = 3 Or OverlayRigOnRig Then
 							' Subgrade strength is shown as k for DesignType 10, 3 or a
 							' rigid-on-rigid overlay. For example, a modulus of 15000 gives k =
 							' (15000 / 26) ^ (1 / 1.284), about 141. The other strength is set to
@@ -455,7 +455,7 @@ Partial Friend Class frmStructure
 						End If
 					End If
 					
-					If DesignType = 10 Or DesignType = 3 Then
+					If DesignType = ePCC Or DesignType = 3 Then
 						If LifeComputation = False Then
 							S1 = S1 & "PCC CDF = " & VB6.Format(CDFPic, "0.00") & ";  "
 						Else
@@ -514,7 +514,7 @@ Partial Friend Class frmStructure
 				AC_Note320 = False
 				AC_Note328 = False
 				
-				If DesignType = 10 Then AC_6E_note_328()
+				If DesignType = ePCC Then AC_6E_note_328()
 				If DesignType = 1 Then AC_6E_note_320()
 				
 				If Not UndefinedLayer And StandardStr And Not _

@@ -329,7 +329,7 @@ Partial Friend Class frmStructure
                   Thick(ILayer) = CType(SVS / UnitsOut.inch, Single)
                End If
             Else 'subgrade change case
-               If (DesignType = 10) Or (DesignType = 3) Or (OverlayRigOnRig) Then
+               If (DesignType = ePCC) Or (DesignType = 3) Or (OverlayRigOnRig) Then
                   'Rigid or overlay for rigid design
                   Temp = CType((ModulusMin(OldLayerCode) / 26) ^ (1 / 1.284) * UnitsOut.pci, Single)
                   Temp1 = CType((ModulusMax(OldLayerCode) / 26) ^ (1 / 1.284) * UnitsOut.pci, Single)
@@ -478,7 +478,7 @@ Partial Friend Class frmStructure
                   ' consistent with the stored modulus.
                   If ILayer = NPLayers Then
 
-                     If (DesignType = 10) Or (DesignType = 3) Or (OverlayRigOnRig) Then
+                     If (DesignType = ePCC) Or (DesignType = 3) Or (OverlayRigOnRig) Then
                         'Rigid or overlay for rigid design
                         kSubGrade = CType((Modulus(ILayer) / 26) ^ (1 / 1.284), Single)
                         CBRSubGrade = 0
