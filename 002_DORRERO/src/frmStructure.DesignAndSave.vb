@@ -521,7 +521,7 @@ L10:            ILayer = 0
         End Try
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowAircraftWindow(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
 
             tmrElapsedSet(False)
@@ -584,7 +584,7 @@ L10:            ILayer = 0
         Me.Refresh()
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AddStopAtom(ByVal sender As System.Object, ByVal e As System.EventArgs)
         '     This form stops allowing structure modification
         Static AtomTempName As New VB6.FixedLengthString(10)
         Dim GStatus As Integer
