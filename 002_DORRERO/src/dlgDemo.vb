@@ -54,7 +54,7 @@ Public Class dlgDemo
         If GetInputSingle(S, SS, SVS) Then DelayTime = Math.Abs(SVS) * 1000
     End Sub
 
-    Private Sub DEMOTEXT_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub dlgDemo_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         '''' USER IS LEAVING CURRENT VIEW ''''
         Dim X As Integer = Me.Location.X
         Dim Y As Integer = Me.Location.Y
