@@ -12,7 +12,7 @@ Module DEMO
     Public DemoFormName As String
     Public DemoCaption As String
     Public DemoInputFileName As String
-    Dim dd As Boolean
+    Dim DelayTimeSet As Boolean
     Public DelayTime As Single ' time delay in demo
     Public DelayFlag As Short
 
@@ -137,8 +137,8 @@ Module DEMO
     End Sub
     Public Sub RunDemo()
         ' The delay is set only on the first run, so a delay changed later stays for later runs.
-        If dd = False Then
-            dd = True
+        If DelayTimeSet = False Then
+            DelayTimeSet = True
             DelayTime = 2000
         End If
         ' DemoStart is true only while the opening dialog is up.
