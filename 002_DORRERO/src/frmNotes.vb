@@ -98,7 +98,7 @@ Friend Class frmNotes
     Private Sub frmNotes_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
 
         ' The startup form stays hidden while this form is shown and is made visible again in
-        ' frmNotes_Closed.
+        ' frmNotes_FormClosing.
         frmStartup.Visible = False
         If DemoState Then
             Me.Refresh()
@@ -110,7 +110,7 @@ Friend Class frmNotes
 
         HelpProvider1.HelpNamespace = Environment.CurrentDirectory & "\DorreRo.chm"
 
-        ' Opens at the startup form's position. frmNotes_Closed copies the position back, so the
+        ' Opens at the startup form's position. frmNotes_FormClosing copies the position back, so the
         ' two windows take turns in the same place.
         Me.Left = frmStartup.Left
         Me.Top = frmStartup.Top
@@ -127,7 +127,7 @@ Friend Class frmNotes
 
     End Sub
 
-    Private Sub frmNotes_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub frmNotes_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         Dim YNC As Short
 
