@@ -309,7 +309,7 @@ Friend Class frmNotes
             InfoDisplayed = False  'need to set this before send msg to edit box, because event handler setting is not reliable due to asynchronus programing.
             'Without changing event handler we sould set this to false right when it is set to true. 
 
-            Dim Temp As Integer = SendMessageBynum(txtNotes.Handle.ToInt32, 207, 0, 0)
+            Dim Temp As Integer = SendMessageBynum(txtNotes.Handle.ToInt32, EM_SETREADONLY, 0, 0)
 
             lblNotesText.Text = "Notes for Section " & SectName
             lblNotesText.Refresh()
@@ -367,7 +367,7 @@ Friend Class frmNotes
 
             Dim handle As System.IntPtr = txtNotes.Handle
 
-            Temp2 = SendMessageBynum(handle.ToInt32, 207, -1, 0)
+            Temp2 = SendMessageBynum(handle.ToInt32, EM_SETREADONLY, -1, 0)
 
             'Set tabs in text box
 
@@ -421,7 +421,7 @@ Friend Class frmNotes
             SS = "New Flexible"
         ElseIf DesignType = 2 Then
             SS = "AC Overlay on Flexible"
-        ElseIf DesignType = 10 Then
+        ElseIf DesignType = ePCC Then
             SS = "New Rigid"
         ElseIf DesignType = 11 Then
             SS = "Unbonded PCC Overlay on Rigid"
