@@ -365,9 +365,7 @@ Friend Class frmNotes
             lblNotesText.Text = "Design Information for Section " & SectName
             lblNotesText.Refresh()
 
-            Dim handle As System.IntPtr = txtNotes.Handle
-
-            Temp2 = SendMessageBynum(handle.ToInt32, EM_SETREADONLY, -1, 0)
+            Temp2 = SendMessageBynum(txtNotes.Handle.ToInt32, EM_SETREADONLY, -1, 0)
 
             'Set tabs in text box
 
@@ -698,9 +696,7 @@ Friend Class frmNotes
                 fname = fname.Substring(0, fname.Length - 4) & ".DES.xml"
 
                 If File.Exists(fname) Then
-                    Dim strr As String = "File " & fname & " already exists. " & NL & "Do you want to replace it?"
-                    Dim ts As Integer = MsgBox(strr, MsgBoxStyle.YesNo, "Save As")
-                    If ts = vbNo Then Exit Sub
+                    If MsgBox("File " & fname & " already exists. " & NL & "Do you want to replace it?", MsgBoxStyle.YesNo, "Save As") = vbNo Then Exit Sub
                 End If
 
             End If
