@@ -489,8 +489,8 @@ Friend Class frmNotes
             Info = Info & "<tr><td  align=" & Chr(34) & "center" & Chr(34) & ">" & k.ToString() & " </td><td  align=" & Chr(34) & "center" & Chr(34) & ">" & S & "</td><td  align=" & Chr(34) & "center" & Chr(34) & ">" & VB6.Format(Thick(k) * UnitsOut.inch, UnitsOut.inchFormat) & "</td><td  align=" & Chr(34) & "center" & Chr(34) & ">"
             Info = Info & VB6.Format(Modulus(k) * UnitsOut.psiMPa, UnitsOut.psiMPaFormat) & "</td>"
 
-            structureinfo.thickness(k - 1) = VB6.Format(Thick(k) * UnitsOut.inch, UnitsOut.inchFormat).ToString
-            structureinfo.modulus(k - 1) = VB6.Format(Modulus(k) * UnitsOut.psiMPa, UnitsOut.psiMPaFormat).ToString
+            structureinfo.thickness(k - 1) = VB6.Format(Thick(k) * UnitsOut.inch, UnitsOut.inchFormat)
+            structureinfo.modulus(k - 1) = VB6.Format(Modulus(k) * UnitsOut.psiMPa, UnitsOut.psiMPaFormat)
 
 
             Temp = DefaultPoisson(Temp2)
@@ -510,13 +510,13 @@ Friend Class frmNotes
 
             structureinfo.poissonRatio(k - 1) = Temp.ToString("0.00")
 
-            structureinfo.streagth(k - 1) = VB6.Format(RCon(k) * UnitsOut.psiMPa, UnitsOut.psiMPaFormat).ToString
+            structureinfo.streagth(k - 1) = VB6.Format(RCon(k) * UnitsOut.psiMPa, UnitsOut.psiMPaFormat)
             Info = Info & "<td  align=" & Chr(34) & "center" & Chr(34) & ">" & VB6.Format(Temp, "0.00") & "</td><td  align=" & Chr(34) & "center" & Chr(34) & ">" & VB6.Format(RCon(k) * UnitsOut.psiMPa, UnitsOut.psiMPaFormat) & "</td></tr>"
         Next k
 
         Info = Info & "</table>"
 
-        TotalThickness = VB6.Format(TotalThick * UnitsOut.inch, UnitsOut.inchFormat).ToString
+        TotalThickness = VB6.Format(TotalThick * UnitsOut.inch, UnitsOut.inchFormat)
         S = "Total thickness to the top of the subgrade = "
         S = S & VB6.Format(TotalThick * UnitsOut.inch, UnitsOut.inchFormat) & " " & UnitsOut.inchName
         Info = Info & "<br><b>" & S & "</b><br><br><br>"
@@ -763,13 +763,13 @@ Friend Class frmNotes
             xw.WriteStartElement("AirplaneInfo")
             xw.WriteElementString("No", I3.ToString())
             xw.WriteElementString("Name", ACName(I3))
-            xw.WriteElementString("GrossWt", VB6.Format(GL(I3) * UnitsOut.pounds, UnitsOut.poundsFormat).ToString)
-            xw.WriteElementString("AnnDepart", VB6.Format(RepsAnnual(I3), "#,##0").ToString)
-            xw.WriteElementString("PerAnnGrowth", VB6.Format(RepsInc(I3) * 100, "0.00").ToString)
+            xw.WriteElementString("GrossWt", VB6.Format(GL(I3) * UnitsOut.pounds, UnitsOut.poundsFormat))
+            xw.WriteElementString("AnnDepart", VB6.Format(RepsAnnual(I3), "#,##0"))
+            xw.WriteElementString("PerAnnGrowth", VB6.Format(RepsInc(I3) * 100, "0.00"))
 
             If DesignType = 1 Or DesignType = 2 Then xw.WriteElementString("SubCDF", "Subgrade CDF")
-            xw.WriteElementString("CDFCont", VB6.Format(jobCDFtable(ISect, I3), "#,###,##0.00").ToString)
-            xw.WriteElementString("CDFMax", VB6.Format(jobCDFacrftMaxtable(ISect, I3), "#,###,##0.00").ToString)
+            xw.WriteElementString("CDFCont", VB6.Format(jobCDFtable(ISect, I3), "#,###,##0.00"))
+            xw.WriteElementString("CDFMax", VB6.Format(jobCDFacrftMaxtable(ISect, I3), "#,###,##0.00"))
             ' Need to compute P2C = Strength/load
 
             P2C = Math.Abs(jobCtoPtable(ISect, I3))
@@ -785,16 +785,16 @@ Friend Class frmNotes
                 P2C_str = P2C.ToString()
             End If
 
-            xw.WriteElementString("PasstoCovRatio", VB6.Format(P2C_str, "##0.00".ToString()))
+            xw.WriteElementString("PasstoCovRatio", VB6.Format(P2C_str, "##0.00"))
 
             ' Zeros are written when the HMA CDF was not calculated, so every AirplaneInfo element
             ' has the same child elements.
             If HMA_CDF_Calc Then
-                xw.WriteElementString("HMACDFCont", VB6.Format(jobCDFtableAC(ISect, I3), "#,###,##0.00").ToString)
-                xw.WriteElementString("HMACDFMax", VB6.Format(jobCDFacrftMaxtableAC(ISect, I3), "#,###,##0.00").ToString)
+                xw.WriteElementString("HMACDFCont", VB6.Format(jobCDFtableAC(ISect, I3), "#,###,##0.00"))
+                xw.WriteElementString("HMACDFMax", VB6.Format(jobCDFacrftMaxtableAC(ISect, I3), "#,###,##0.00"))
             Else
-                xw.WriteElementString("HMACDFCont", VB6.Format(0, "#,###,##0.00").ToString)
-                xw.WriteElementString("HMACDFMax", VB6.Format(0, "#,###,##0.00").ToString)
+                xw.WriteElementString("HMACDFCont", VB6.Format(0, "#,###,##0.00"))
+                xw.WriteElementString("HMACDFMax", VB6.Format(0, "#,###,##0.00"))
             End If
 
             HMAP2C = Math.Abs(jobCtoPtableAC(ISect, I3))
@@ -809,7 +809,7 @@ Friend Class frmNotes
                 HMAP2C_str = HMAP2C.ToString()
             End If
 
-            xw.WriteElementString("HMAPasstoCovRatio", VB6.Format(HMAP2C_str, "##0.00".ToString()))
+            xw.WriteElementString("HMAPasstoCovRatio", VB6.Format(HMAP2C_str, "##0.00"))
 
             xw.WriteEndElement()
 
