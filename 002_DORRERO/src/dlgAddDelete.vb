@@ -206,8 +206,7 @@ Friend Class dlgAddDelete
         ' CheckedChanged also fires on the button being unchecked; only the newly checked one sets
         ' Iopt.
         If eventSender.Checked Then
-            Dim Index As Short = optAddDelete.GetIndex(eventSender)
-            Iopt = Index
+            Iopt = optAddDelete.GetIndex(eventSender)
         End If
     End Sub
 	''' <summary>

@@ -119,8 +119,7 @@ Friend Class dlgLayerType
 
 	Private Sub OptLayerType_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles optLayerType.CheckedChanged
 		If eventSender.Checked Then
-			Dim Index As Short = optLayerType.GetIndex(eventSender)
-			Iopt = Index
+			Iopt = optLayerType.GetIndex(eventSender)
 		End If
 	End Sub
     Private Sub OptLayerType_DblClick(ByRef Index As Short)
