@@ -87,7 +87,7 @@ Public Class dlgOptions
         My.Forms.frmStartup.chkUnitsConversion.Checked = False
         labelCDFExitError.Text = DefaultCDFExitError
         CDFExitErr = DefaultCDFExitError
-        ' 0.4 is also the fallback on 771 and 780. Keep them equal. The label shows "0.4" here but
+        ' 0.4 is also the fallback in labelLifeError_Click. Keep them equal. The label shows "0.4" here but
         ' "0.40" after an edit.
         labelLifeError.Text = 0.4
         LifeError = 0.4
@@ -266,7 +266,7 @@ Public Class dlgOptions
         If GetInputSingle(S, SS, SVS) Then
 
             ' The entry is in display units and is divided back to the stored unit before the
-            ' test. The limits on 615-616 are in that stored unit and are only scaled when shown.
+            ' test. The limits CrackRatePropagationHigh and Low are in that stored unit and are only scaled when shown.
             DataTemp = Math.Abs(SVS) / UnitsOut.inch
             If DataTemp > CrackRatePropagationHigh Then
                 DataTemp = DefaultCrackRatePropagation
