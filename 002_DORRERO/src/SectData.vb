@@ -94,7 +94,7 @@ Partial Module FEDFAA1
             Case "Asphalt" : DesignType = 1
             Case "AC Overlay" : DesignType = If(OnPCC, 13, 2)
             Case "PCC Overlay on Flex." : DesignType = 3
-            Case "PCC" : DesignType = 10
+            Case "PCC" : DesignType = ePCC
             Case "PCC Overlay Unbond" : DesignType = 11
             Case "PCC Overlay Part Bond" : DesignType = 12
             Case "Undefined" : DesignType = If(OnPCC, 13, 0)
