@@ -1712,8 +1712,8 @@ SkipItemDelete:
                 If Not (VB6.GetItemString(lstJobs, lstJobs.SelectedIndex) = "Samples") Then
                     frmStructure.DefInstance.Show()
                     frmStructure.DefInstance._chkOptions_1.Checked = True
-                    frmStructure.DefInstance.rrr()
-                    frmStructure.DefInstance.www()
+                    frmStructure.DefInstance.ClickLife()
+                    frmStructure.DefInstance.ClickBack()
                 End If
             Next
         Catch ex As Exception

@@ -541,7 +541,7 @@ L10:            ILayer = 0
     ''' <summary>
     ''' The cmdLife click handler is called with Nothing for both sender and event arguments.
     ''' </summary>
-    Public Sub rrr()
+    Public Sub ClickLife()
         Dim eventSender As System.Object
         Dim eventArgs As System.EventArgs
         Try
@@ -559,7 +559,7 @@ L10:            ILayer = 0
     ''' <summary>
     ''' The cmdBack click handler is called with Nothing for both sender and event arguments.
     ''' </summary>
-    Public Sub www()
+    Public Sub ClickBack()
         Dim eventSender As System.Object
         Dim eventArgs As System.EventArgs
         Try
