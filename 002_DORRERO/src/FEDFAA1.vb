@@ -156,7 +156,7 @@ Partial Module FEDFAA1
     Public LastTT As Single
     Public SCIE As Single
     Public DThick As Single
-    Public Ijk As Short
+    Public Bracketed As Short
     Public NStrIterations As Short
     Public RunTimeSelected As Integer
     Public tdiff As Long

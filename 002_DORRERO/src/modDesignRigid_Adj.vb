@@ -609,7 +609,7 @@ Module modDesignRigid_Adj
         ' life T1min to 0.
         If SCIB < 100 Then LifeExistPCC = 100
 
-        Ijk = 0     '****************************************************************
+        Bracketed = 0     '****************************************************************
         '****************** Define Sectional Condition Index Values *****************
         SCIE = 80       '5/15/2005 Minimum CCI for black top is changed to 57 from 60
         DThick = 2
@@ -708,9 +708,9 @@ Module modDesignRigid_Adj
                         GoTo Converged
                     End If
                 End If
-                ' Ijk nonzero means a bracket already exists. The new point replaces its upper
+                ' Bracketed nonzero means a bracket already exists. The new point replaces its upper
                 ' (too-long-life) end.
-                If Ijk <> 0 Then
+                If Bracketed <> 0 Then
                     ThickNewMax = Thick(1)
                     Lnew = LastLifeDiff + Life
                     Lroot = PosLifeDiff + Life
@@ -760,7 +760,7 @@ Module modDesignRigid_Adj
                     ThickOverlayFinal = Thick(1)
                     GoTo Converged
                 End If
-                If Ijk <> 0 Then
+                If Bracketed <> 0 Then
                     ThickOverlayBegin = Thick(1)
                     Lroot = LastLifeDiff + Life
                     Lnew = PosLifeDiff + Life
@@ -795,7 +795,7 @@ Module modDesignRigid_Adj
                 End If
             End If
             ' Interpolation receives the life values (difference plus Life) at both bracket ends.
-            Ijk = 1
+            Bracketed = 1
             Lroot = LastLifeDiff + Life
             Lnew = PosLifeDiff + Life
             Call Interpolation(ThickOverlayBegin, ThickNewMax, Lroot, Lnew, Thick(1))

@@ -568,7 +568,7 @@ SkipThisAC:
     ''' <summary>
     ''' Searches overlay thickness Thick(1) until the life difference from LeafLifeTotal_NP is
     ''' within LifeError. It first steps by DThick toward the sign change, up to 10 steps, never
-    ''' below the minimum MinOverlayThick. Once bracketed (Ijk = 1), each new point comes from Interpolation
+    ''' below the minimum MinOverlayThick. Once bracketed (Bracketed = 1), each new point comes from Interpolation
     ''' between the ends. After more than 12 evaluations the current thickness is accepted.
     ''' </summary>
     Sub DesignRigidOverlay_NP()
@@ -595,7 +595,7 @@ SkipThisAC:
         ' LifeExistPCC 100 makes LeafLifeTotal_NP skip its existing-life check and set T1min to 0.
         If SCIB < 100 Then LifeExistPCC = 100
 
-        Ijk = 0
+        Bracketed = 0
         SCIE = 80
         DThick = 2
 
@@ -702,7 +702,7 @@ SkipThisAC:
                 ' Once bracketed, the current surplus point replaces the thick end. Interpolation
                 ' always receives, in order: thin thickness, thick thickness, life at thin, life
                 ' at thick. z3 and z4 swap roles between branches, but that order holds.
-                If Ijk <> 0 Then
+                If Bracketed <> 0 Then
                     V = Thick(1)
                     z3 = Life1 + Life
                     z4 = LifeSurplus + Life
@@ -757,7 +757,7 @@ SkipThisAC:
                     GoTo Converged
                 End If
                 ' Once bracketed, a deficit point replaces the thin end.
-                If Ijk <> 0 Then
+                If Bracketed <> 0 Then
                     Delt = Thick(1)
                     z4 = Life1 + Life
                     z3 = LifeSurplus + Life
@@ -796,7 +796,7 @@ SkipThisAC:
                 LifeSurplus = LifeDiff
             End If
 
-            Ijk = 1
+            Bracketed = 1
             z4 = Life1 + Life
             z3 = LifeSurplus + Life
             Interpolation(Delt, V, z4, z3, Thick(1))
