@@ -135,8 +135,8 @@ Friend Class frmViewGear
         Try
             ' Both arrays are indexed by IC, so an aircraft past list position 60 raises an
             ' exception that the Catch reports.
-            Dim GLMins(60) As Single
-            Dim GLMaxs(60) As Single
+            Dim EllipseWidths(60) As Single
+            Dim EllipseHeights(60) As Single
             Dim strFormat As StringFormat
             Dim fntSetFont As New Font("Ariel", 8, FontStyle.Regular)
             Dim brColor As SolidBrush
@@ -392,18 +392,18 @@ Friend Class frmViewGear
             ' Tire ellipses are WT x 1.5 wide and TW x 1.5 tall in drawing units. WT 10 and TW 20
             ' give 15 by 30, so wd2 = 7.5 and hd2 = 15. The hover hit box uses the same half
             ' sizes.
-            GLMins(IC) = WT(IC) * 1.5
-            GLMaxs(IC) = TW(IC) * 1.5
+            EllipseWidths(IC) = WT(IC) * 1.5
+            EllipseHeights(IC) = TW(IC) * 1.5
 
             xCenter = 0
             yCenter = 0
-            wd2 = GLMins(IC) / 2
-            hd2 = GLMaxs(IC) / 2
-            Dim perMinMax As Single
-            ' GLMins(IC) * perMinMax rebuilds GLMaxs(IC) as the ellipse height. When WT(IC) is
-            ' zero the ratio is infinite and the product is NaN, so CInt throws and the Catch
-            ' below shows the message.
-            perMinMax = GLMaxs(IC) / GLMins(IC)
+            wd2 = EllipseWidths(IC) / 2
+            hd2 = EllipseHeights(IC) / 2
+            Dim HeightPerWidth As Single
+            ' EllipseWidths(IC) * HeightPerWidth rebuilds EllipseHeights(IC) as the ellipse
+            ' height. When WT(IC) is zero the ratio is infinite and the product is NaN, so CInt
+            ' throws and the Catch below shows the message.
+            HeightPerWidth = EllipseHeights(IC) / EllipseWidths(IC)
             TrackBy2 = 0
             Dim Belly As Single = 0
 
@@ -417,22 +417,22 @@ Friend Class frmViewGear
                 ETT = AC(LI).libTT / 2
                 If AC(LI).libGear = "E" Or ((Mid(ACName(IC), 1, 8) = "A340-500" Or Mid(ACName(IC), 1, 8) = "A340-600") And InStr(4, ACName(IC), "Belly", CompareMethod.Text) > 0) Or Mid(ACName(IC), 1, 4) = "IL86" And InStr(4, ACName(IC), "Belly", CompareMethod.Text) > 0 Then
 
-                    GraphicsFig.FillEllipse(brColor, CInt(ETT - wd2), CInt(yCenter + AC(LI).libB - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(ETT - wd2), CInt(yCenter + AC(LI).libB - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
-                    GraphicsFig.FillEllipse(brColor, CInt(ETT - wd2), CInt(yCenter - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(ETT - wd2), CInt(yCenter - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
-                    GraphicsFig.FillEllipse(brColor, CInt(-ETT - wd2), CInt(yCenter + AC(LI).libB - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(-ETT - wd2), CInt(yCenter + AC(LI).libB - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
-                    GraphicsFig.FillEllipse(brColor, CInt(-ETT - wd2), CInt(yCenter - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(-ETT - wd2), CInt(yCenter - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
                     TrackBy2 = 0
                 ElseIf AC(LI).libGear = "A" Then
 
-                    GraphicsFig.FillEllipse(brColor, CInt(-wd2), CInt(yCenter - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(-wd2), CInt(yCenter - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
                 Else
 
-                    GraphicsFig.FillEllipse(brColor, CInt(ETT - wd2), CInt(yCenter - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(ETT - wd2), CInt(yCenter - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
-                    GraphicsFig.FillEllipse(brColor, CInt(-ETT - wd2), CInt(yCenter - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(-ETT - wd2), CInt(yCenter - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
                 End If
             ElseIf (AC(LI).libIGear = 3 Or ACName(IC) = "C-5" Or ACName(IC) = "NLA-A" Or ACName(IC) = "C-130") And ACName(IC) <> "IL86" Then
@@ -450,11 +450,11 @@ Friend Class frmViewGear
                         TTX = AC(LI).libTX(J) - xCenter - TrackBy2
                         TTY = AC(LI).libTY(J) - yCenter
 
-                        GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                        GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
                         ' Each wheel is drawn again at -TTX, so one gear's library coordinates
                         ' produce a mirrored pair on both sides of x = 0.
-                        GraphicsFig.FillEllipse(brColor, CInt(-TTX - wd2), CInt(TTY - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                        GraphicsFig.FillEllipse(brColor, CInt(-TTX - wd2), CInt(TTY - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
                     Next
                 Else
@@ -472,9 +472,9 @@ Friend Class frmViewGear
                         TTX = AC(LI).libTX(J) - xCenter - TrackBy2
                         TTY = AC(LI).libTY(J) - yCenter
 
-                        GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                        GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
-                        GraphicsFig.FillEllipse(brColor, CInt(-TTX - wd2), CInt(TTY - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                        GraphicsFig.FillEllipse(brColor, CInt(-TTX - wd2), CInt(TTY - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
                     Next
                 End If
 
@@ -490,7 +490,7 @@ Friend Class frmViewGear
                     TTX = AC(LI).libTX(J) - xCenter
                     TTY = AC(LI).libTY(J) - yCenter
 
-                    GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
                 Next
             ElseIf AC(LI).libIGear = 4 And [ACName](IC) <> "C-5" Then
@@ -513,9 +513,9 @@ Friend Class frmViewGear
                     TTX = AC(LI).libTX(J) - xCenter - TrackBy2
                     TTY = AC(LI).libTY(J) - yCenter + Belly
 
-                    GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
-                    GraphicsFig.FillEllipse(brColor, CInt(-TTX - wd2), CInt(TTY - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(-TTX - wd2), CInt(TTY - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
                 Next
                 TrackBy2 = (AC(LI).libTT + AC(LI).libTG) / 2
@@ -524,9 +524,9 @@ Friend Class frmViewGear
                     TTX = AC(LI).libTX(J) - xCenter - TrackBy2
                     TTY = AC(LI).libTY(J) - yCenter + Belly
 
-                    GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
-                    GraphicsFig.FillEllipse(brColor, CInt(-TTX - wd2), CInt(TTY - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(-TTX - wd2), CInt(TTY - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
                 Next
 
@@ -544,9 +544,9 @@ Friend Class frmViewGear
                     TTX = AC(LI).libTX(J) - xCenter - TrackBy2
                     TTY = AC(LI).libTY(J) - yCenter
 
-                    GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
-                    GraphicsFig.FillEllipse(brColor, CInt(-TTX - wd2), CInt(TTY - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(-TTX - wd2), CInt(TTY - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
                 Next
 
@@ -565,9 +565,9 @@ Friend Class frmViewGear
                     TTX = AC(LI).libTX(J) - xCenter - TrackBy2
                     TTY = AC(LI).libTY(J) - yCenter
 
-                    GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
-                    GraphicsFig.FillEllipse(brColor, CInt(-TTX - wd2), CInt(TTY - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(-TTX - wd2), CInt(TTY - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
                 Next
             ElseIf ACName(IC) = "An-124" Or ACName(IC) = "An-225" Then
@@ -585,9 +585,9 @@ Friend Class frmViewGear
                     TTX = AC(LI).libTX(J) - xCenter - TrackBy2
                     TTY = AC(LI).libTY(J) - yCenter
 
-                    GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(TTX - wd2), CInt(TTY - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
-                    GraphicsFig.FillEllipse(brColor, CInt(-TTX - wd2), CInt(TTY - hd2), CInt(GLMins(IC)), CInt(GLMins(IC) * perMinMax))
+                    GraphicsFig.FillEllipse(brColor, CInt(-TTX - wd2), CInt(TTY - hd2), CInt(EllipseWidths(IC)), CInt(EllipseWidths(IC) * HeightPerWidth))
 
 
                 Next
