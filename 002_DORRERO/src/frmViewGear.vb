@@ -3,9 +3,9 @@ Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 ''' <summary>
 ''' Draws the selected aircraft's wheel layout to scale in picGear4 and shows its gross weight,
-''' percent on gear and tire pressure. LI, xCenter, TrackBy2, wd2, hd2, yheight and pp1 are set by
-''' the drawing code and read by the hover handler, so hover results always belong to the aircraft
-''' last drawn.
+''' percent on gear and tire pressure. LI, xCenter, TrackBy2, wd2, hd2, yheight and CenterMarkY are
+''' set by the drawing code and read by the hover handler, so hover results always belong to the
+''' aircraft last drawn.
 ''' </summary>
 Friend Class frmViewGear
     Inherits System.Windows.Forms.Form
@@ -31,7 +31,7 @@ Friend Class frmViewGear
     Dim xCenter As Single
     Dim TrackBy2 As Single
     Dim yCenter As Single
-    Dim pp1 As Single
+    Dim CenterMarkY As Single
 
     Private Print_image As Image
     Private Declare Function BitBlt Lib "gdi32.dll" (ByVal hdcDest As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal Width As Integer, ByVal Height As Integer, ByVal hdcSrc As IntPtr, ByVal xSrc As Integer, ByVal ySrc As Integer, ByVal dwRop As Integer) As Boolean
@@ -212,22 +212,22 @@ Friend Class frmViewGear
             xtrans = xtrans / AC(LI).libNTires
             ytrans = ytrans / AC(LI).libNTires
 
-            ' For libGear "N" the offset is forced to half the gear height, which makes pp1 zero
-            ' and puts the center mark on the origin.
+            ' For libGear "N" the offset is forced to half the gear height, which makes CenterMarkY
+            ' zero and puts the center mark on the origin.
             If AC(LI).libGear = "N" Then ytrans = yheight / 2 'Translate center of gear to y axis
-            ' ytrans is the mean tire y, so pp1 is that mean minus half the gear height.
-            pp1 = ytrans - yheight / 2
+            ' ytrans is the mean tire y, so CenterMarkY is that mean minus half the gear height.
+            CenterMarkY = ytrans - yheight / 2
 
             ' InStr starts at character 4, so "Belly" is matched only from the fourth character
             ' on. For these entries the center mark moves by half of libB.
             If InStr(4, ACName(IC), "Belly", CompareMethod.Text) > 0 Then
-                GraphicsFig.DrawLine(Pens.Black, -10, pp1 + AC(LI).libB / 2, 10, pp1 + AC(LI).libB / 2)
-                GraphicsFig.DrawLine(Pens.Black, 0, pp1 - 10 + AC(LI).libB / 2, 0, pp1 + 10 + AC(LI).libB / 2)
-                GraphicsFig.DrawEllipse(Pens.Black, -5, pp1 + AC(LI).libB / 2 - 5, 10, 10)
+                GraphicsFig.DrawLine(Pens.Black, -10, CenterMarkY + AC(LI).libB / 2, 10, CenterMarkY + AC(LI).libB / 2)
+                GraphicsFig.DrawLine(Pens.Black, 0, CenterMarkY - 10 + AC(LI).libB / 2, 0, CenterMarkY + 10 + AC(LI).libB / 2)
+                GraphicsFig.DrawEllipse(Pens.Black, -5, CenterMarkY + AC(LI).libB / 2 - 5, 10, 10)
             Else
-                GraphicsFig.DrawLine(Pens.Black, -10, pp1, 10, pp1)
-                GraphicsFig.DrawLine(Pens.Black, 0, pp1 - 10, 0, pp1 + 10)
-                GraphicsFig.DrawEllipse(Pens.Black, -5, pp1 - 5, 10, 10)
+                GraphicsFig.DrawLine(Pens.Black, -10, CenterMarkY, 10, CenterMarkY)
+                GraphicsFig.DrawLine(Pens.Black, 0, CenterMarkY - 10, 0, CenterMarkY + 10)
+                GraphicsFig.DrawEllipse(Pens.Black, -5, CenterMarkY - 5, 10, 10)
             End If
 
             If frmStartup.chkUnitsConversion.Checked = False Then
@@ -886,7 +886,7 @@ Drawn:
             Next
         ElseIf InStr(4, AC(LI).libACName, "Belly", CompareMethod.Text) > 0 Then
             For I = 1 To AC(LI).libNTires
-                If Abs(AC(LI).libTX(I) - xCenter - TrackBy2 - (e.X - 245) / GraphScale) < wd2 And Abs(AC(LI).libTY(I) - (GrHt_l - e.Y) / GraphScale + pp1) - AC(LI).libB / 2 < hd2 Then
+                If Abs(AC(LI).libTX(I) - xCenter - TrackBy2 - (e.X - 245) / GraphScale) < wd2 And Abs(AC(LI).libTY(I) - (GrHt_l - e.Y) / GraphScale + CenterMarkY) - AC(LI).libB / 2 < hd2 Then
                     If ColorXY.ToArgb = Color.Black.ToArgb Then
                         lblCoord.Visible = True
                         lblCoord.Text = "Wheel Coordinates" & NL & "X = " & AC(LI).libTX(I) * UnitsOut.inch & NL & "Y = " & (AC(LI).libTY(I) + AC(LI).libB / 2) * UnitsOut.inch
