@@ -643,7 +643,7 @@ Drawn:
             S = S + VB6.Format(0.6F, "0.00")
             S = S + " x " + VB6.Format((LibGrLoad * UnitsOut.pounds), UnitsOut.poundsFormat) + "." + NL2
             S = S + "The default value of gross load has been selected."
-            Ret = MsgBoxDQ(S, 0)
+            Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly)
         ElseIf CurrentGrLoad > RangeHigh Then
             CurrentGrLoad = LibGrLoad
             lblGrossLoad.Text = VB6.Format((LibGrLoad * UnitsOut.pounds), UnitsOut.poundsFormat) + " " + UnitsOut.poundsName
@@ -651,7 +651,7 @@ Drawn:
             S = S + VB6.Format(1.25F, "0.00")
             S = S + " x " + VB6.Format((LibGrLoad * UnitsOut.pounds), UnitsOut.poundsFormat) + "." + NL2
             S = S + "The default value of gross load has been selected."
-            Ret = MsgBoxDQ(S, 0)
+            Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly)
 
         End If
     End Sub
@@ -688,7 +688,7 @@ Drawn:
                 S = "wing"
             End If
             S = "Could not find the " + S + " gear."
-            Ret = MsgBoxDQ(S, 0, "Changing Airplane Data")
+            Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Changing Airplane Data")
         End If
 
     End Sub
@@ -707,7 +707,7 @@ Drawn:
             S = S & "They are included only as examples." + NL2
             S = S & "Use Copy Section in the Startup window to create" + NL
             S = S & "a new section which can be modified."
-            Ret = MsgBoxDQ(S, 0, "Airplane in Job Samples")
+            Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Airplane in Job Samples")
 
             Exit Sub
         End If
