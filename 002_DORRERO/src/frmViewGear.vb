@@ -102,10 +102,8 @@ Friend Class frmViewGear
     End Sub
 
     Private Sub lblPercentGLNumber_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblPercentGLNumber.Click
-        Dim lPercentGL As Single
         ' MGpcnt holds a fraction, so 0.95 shows as "95.0".
-        lPercentGL = MGpcnt(lstAircraft.SelectedIndex + 1) * 100
-        lblPercentGLNumber.Text = VB6.Format(lPercentGL, "###.0")
+        lblPercentGLNumber.Text = VB6.Format(MGpcnt(lstAircraft.SelectedIndex + 1) * 100, "###.0")
     End Sub
 
     ''' <summary>
