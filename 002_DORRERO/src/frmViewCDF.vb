@@ -181,11 +181,8 @@ Public Class frmViewCDF
             graph.DrawLine(drawPenAC(I3 - 1), (I - 1) * 10 + 5, CDFdata2(1, I1, I), -((I - 1) * 10 + 5), CDFdata2(1, I1, I))
         Next
         'Draw cumulative CDFs
-        Dim I2, Pass As Integer
         ' Row NAC+1 of CDFdata2 holds the cumulative total for all aircraft.
-        Pass = NAC + 1
-        I2 = NAC + 1
-        For I1 = Pass To I2
+        For I1 = NAC + 1 To NAC + 1
             For I = 1 To 40
                 graph.DrawLine(drawPenCDF, (I - 1) * 10 + 5, CDFdata2(1, I1, I), I * 10 + 5, CDFdata2(1, I1, I + 1))
                 graph.DrawLine(drawPenCDF, -((I - 1) * 10 + 5), CDFdata2(1, I1, I), -(I * 10 + 5), CDFdata2(1, I1, I + 1))
@@ -214,9 +211,8 @@ Public Class frmViewCDF
         graph.Clear(PictureBox2.BackColor)
         stringFormat.FormatFlags = StringFormatFlags.DirectionRightToLeft
         Dim I As Integer
-        Dim ACnum, I2 As Short
-        I2 = CShort(Math.Min(MaxAC1, NAC))
-        For ACnum = 1 To I2
+        Dim ACnum As Short
+        For ACnum = 1 To CShort(Math.Min(MaxAC1, NAC))
             graph.DrawLine(drawPenAC(ACnum - 1), 2, 7 + (ACnum - 1) * 15, 40, 7 + (ACnum - 1) * 15)
         Next ACnum
         ' After the loop ACnum is one past the last aircraft, so the cumulative line goes one row
