@@ -632,7 +632,7 @@ Partial Friend Class frmStartup
                     S = "New Flexible"
                 ElseIf DesignType = 2 Then
                     S = "AC on Flexible"
-                ElseIf DesignType = 10 Then
+                ElseIf DesignType = ePCC Then
                     S = "New Rigid"
                 ElseIf DesignType = 11 Then
                     S = "Unbonded on Rigid"

@@ -89,7 +89,7 @@ Partial Friend Class frmStructure
             lstStrFilesNoRepeat = False
             If FEDFAA1.DesignType = 1 Then
                 IterLayerChosen = FEDFAA1.NPLayers - 1
-            ElseIf FEDFAA1.DesignType = 10 Or FEDFAA1.DesignType = 3 Then 'SuPAVE
+            ElseIf FEDFAA1.DesignType = ePCC Or FEDFAA1.DesignType = 3 Then 'SuPAVE
                 IterLayerChosen = 1
             Else
                 IterLayerChosen = 1 'This value is for GARMETIXRigid
