@@ -163,7 +163,7 @@ Partial Module FILEPROC
             Next i
         Catch ex As Exception
             S = "Job file " & JobName & ".JOB could not be read" & NL & "and has not been converted." & NL2 & ex.Message
-            Ret = MsgBoxDQ(S, 0, "Converting a Job File")
+            Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Converting a Job File")
             Exit Sub
         End Try
         WriteJobFileXML()

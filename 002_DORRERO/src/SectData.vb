@@ -148,7 +148,7 @@ Partial Module FEDFAA1
                 S = S & "layer " & (i + 1) & ", " & LayerTypePic(LCode(i + 1)) & "." & NL2
                 S = S & "A PCC layer cannot be placed directly" & NL & "on an aggregate layer." & NL2
                 S = S & "Change the structure, then click" & NL & "End Modify again."
-                Ret = MsgBoxDQ(S, 0, "Checking the Structure")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Checking the Structure")
                 AbortModify = True
                 Exit Sub
             End If

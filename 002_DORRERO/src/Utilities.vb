@@ -28,7 +28,7 @@ Partial Module FEDFAA1
                 Return True
             End If
             S = """" & Entry & """ is not a number." & NL2 & "Enter a number, or click Cancel to retain the old value."
-            Ret = MsgBoxDQ(S, 0, Title)
+            Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, Title)
         Loop
     End Function
 

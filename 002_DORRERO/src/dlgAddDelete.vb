@@ -58,7 +58,7 @@ Friend Class dlgAddDelete
                 S = S & NL & "in a structure is 5."
                 S = S & NL2 & "This structure already has 5 layers."
                 S = S & NL & "No more can be added."
-                Ret = MsgBoxDQ(S, 0, "Too Many Layers")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Too Many Layers")
                 Exit Sub
             ElseIf OverlayRigOnRig And NPLayers = 6 Then
                 SS = VB6.Format(MAXLAYERS, "0")
@@ -66,7 +66,7 @@ Friend Class dlgAddDelete
                 S = S & NL & "in a structure is 6."
                 S = S & NL2 & "This structure already has 6 layers."
                 S = S & NL & "No more can be added."
-                Ret = MsgBoxDQ(S, 0, "Too Many Layers")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Too Many Layers")
                 Exit Sub
 
             ElseIf NPLayers = MAXLAYERS Then
@@ -74,7 +74,7 @@ Friend Class dlgAddDelete
                 S = "The maximum number of layers allowed in a structure is " & SS & "."
                 S = S & NL & "This structure already has " & SS & " layers."
                 S = S & NL & "No more can be added."
-                Ret = MsgBoxDQ(S, 0, "Too Many Layers")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Too Many Layers")
                 Exit Sub
             End If
 
@@ -104,21 +104,21 @@ Friend Class dlgAddDelete
             If DesignType = ePCC Then
                 If NPLayers <= 3 Then
                     S = "The stucture cannot have less than three layers"
-                    Ret = MsgBoxDQ(S, 0, "Not Enough Layers")
+                    Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Not Enough Layers")
                     Exit Sub
                 End If
             End If
             If OverlayRigOnRig Then
                 If NPLayers <= 4 Then
                     S = "The stucture cannot have less than four layers"
-                    Ret = MsgBoxDQ(S, 0, "Not Enough Layers")
+                    Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Not Enough Layers")
                     Exit Sub
                 End If
             End If
             ' Applies to every design type, after the stricter type-specific minimums.
             If NPLayers <= 2 Then
                 S = "The stucture cannot have less than two layers"
-                Ret = MsgBoxDQ(S, 0, "Not Enough Layers")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Not Enough Layers")
                 Exit Sub
             End If
             Designed = #11/1/1971#

@@ -142,7 +142,7 @@ Friend Class frmLoadFile
             S = S & "They are included only as examples." + NL2
             S = S & "Use Copy Section in the Startup window to create" + NL
             S = S & "a new section which can be modified."
-            Ret = MsgBoxDQ(S, 0, "Airplane in Job Samples")
+            Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Airplane in Job Samples")
             SamplesRefused = True
         End If
     End Function
@@ -199,7 +199,7 @@ Friend Class frmLoadFile
         If NAC + NAdd > 60 Then
             S = "A section can have at most 60 airplanes." + NL2
             S = S & "Remove an airplane before adding another."
-            Ret = MsgBoxDQ(S, 0, "Adding an Airplane")
+            Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Adding an Airplane")
             Exit Sub
         End If
         AddAC(LI, AC(LI).libGL, 1000, 0)
@@ -270,7 +270,7 @@ Friend Class frmLoadFile
                     End If
                     S = S + " x " + VB6.Format((AC(LI).libGL * UnitsOut.pounds), UnitsOut.poundsFormat) + "." + NL2
                     S = S + "The default value of gross load has been selected."
-                    Ret = MsgBoxDQ(S, 0)
+                    Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly)
                     Value = AC(LI).libGL
                 End If
                 GL(IC) = Value

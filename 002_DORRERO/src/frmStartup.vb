@@ -587,7 +587,7 @@ Partial Friend Class frmStartup
                 End While
             Else
                 S = "There are no job files" & NL & "in directory " & WorkingDir & "."
-                Ret = MsgBoxDQ(S, 0, "No Job Files")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "No Job Files")
             End If
             ' lstJobs is Sorted, so index 0 is the alphabetically first entry, not necessarily
             ' "Samples". The list always has at least that entry, and selecting it raises
@@ -752,7 +752,7 @@ Skip2:
                 If StrComp(JobName, "Samples", CompareMethod.Text) = 0 Then
                     S = "Job Samples is part of the system." & NL
                     S = S & "No more sections can be added."
-                    Ret = MsgBoxDQ(S, 0, "Copying a Section")
+                    Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Copying a Section")
                 Else
                     ' The name dialog opens with the source section's name. An empty InputFileName
                     ' after the dialog means nothing is copied.
@@ -767,9 +767,9 @@ Skip2:
                         Call ReadJobFileXML()
                         If selIndex Then
                             S = "Cannot copy to this job file."
-                            Ret = MsgBoxDQ(S, 0, "File Error")
+                            Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "File Error")
                         ElseIf NSects = 100 Then ' the section limit, as for a new section
-                            Ret = MsgBoxDQ("The maximum number of sections in a job is " & Str(CShort(100)) & NL2 & "No action will be taken.", 0, "Copying a Section")
+                            Ret = MsgBoxDQ("The maximum number of sections in a job is " & Str(CShort(100)) & NL2 & "No action will be taken.", MsgBoxStyle.OkOnly, "Copying a Section")
                         Else
                             ' InsertNewSect fills the new slot from the current-section values.
                             ' The job and notes files are written only when no name clash was
@@ -1178,7 +1178,7 @@ Skip2:
             Next j
             If DemoJobIndex = CShort(-1) Or k = CShort(-1) Then
                 S = "An error has occurred." & NL & "The demo. will be terminated."
-                Ret = MsgBoxDQ(S, 0, "Demo Error")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Demo Error")
                 DemoState = False
                 GoTo SkipItemDelete
             End If
@@ -1294,7 +1294,7 @@ SkipItemDelete:
 
             If NSects = 0 Then
                 S = "There are no sections in job " & JobName & "."
-                Ret = MsgBoxDQ(S, 0, "Structure Button")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Structure Button")
                 Exit Sub
             End If
 
@@ -1320,7 +1320,7 @@ SkipItemDelete:
 
             If NSects = 0 Then
                 S = "There are no sections in job " & JobName & "."
-                Ret = MsgBoxDQ(S, 0, "Notes Button")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Notes Button")
                 Exit Sub
             End If
 
@@ -1353,11 +1353,11 @@ SkipItemDelete:
                 S = "There are no sections" & NL
                 S = S & "to delete." & NL2
                 S = S & "No action will be taken."
-                Ret = MsgBoxDQ(S, 0, "Deleting a Section")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Deleting a Section")
             ElseIf JobName = "Samples" Then
                 S = "Job Samples is part of the system." & NL
                 S = S & "Sections cannot be deleted." & NL2
-                Ret = MsgBoxDQ(S, 0, "Deleting a Section")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Deleting a Section")
             Else 'SectName
                 S = "Deleting section " & jobSectName(ISect) & " in job " & JobName & "." & NL2
                 S = S & "Do you want to continue?"
@@ -1446,7 +1446,7 @@ SkipItemDelete:
                 If NSects = 0 Then
                     S = "There are no sections to copy" & NL2
                     S = S & "Please select a job with sections."
-                    Ret = MsgBoxDQ(S, 0, "Copying a Section")
+                    Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Copying a Section")
                     ButtonCopy = False
                     Exit Sub
                 End If
@@ -1545,7 +1545,7 @@ SkipItemDelete:
             If StrComp(JobName, "Samples", CompareMethod.Text) = 0 Then
                 S = "Job Samples is part of the system." & NL
                 S = S & "New sections cannot be added."
-                Ret = MsgBoxDQ(S, 0, "Adding a New Section")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Adding a New Section")
                 Exit Sub
             End If
 
@@ -1553,7 +1553,7 @@ SkipItemDelete:
                 S = "There are no sections" & NL
                 S = S & "to duplicate." & NL2
                 S = S & "No action will be taken."
-                Ret = MsgBoxDQ(S, 0, "Duplicating a Section")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Duplicating a Section")
                 Exit Sub
 
             End If
@@ -1563,7 +1563,7 @@ SkipItemDelete:
                 S = "The maximum number of sections in a job is " & Str(CShort(100)) & NL2
                 S = S & "Delete an old section or create a new job." & NL2
                 S = S & "No action will be taken now."
-                Ret = MsgBoxDQ(S, 0, InputFileNameCaption)
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, InputFileNameCaption)
                 Exit Sub
             End If
 
@@ -1621,7 +1621,7 @@ SkipItemDelete:
             ElseIf StrComp(JobName, "Samples", CompareMethod.Text) = 0 Then
                 S = "Job Samples is part of the system." & NL
                 S = S & "It cannot be deleted."
-                Ret = MsgBoxDQ(S, 0, "Deleting a Job")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Deleting a Job")
             End If
 
         Catch ex As Exception
@@ -1662,7 +1662,7 @@ SkipItemDelete:
             If StrComp(InputFileName, "Samples", CompareMethod.Text) = 0 Then
                 S = "Samples is a reserved job name." & NL
                 S = S & "It cannot be reused."
-                Ret = MsgBoxDQ(S, 0, InputFileNameCaption)
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, InputFileNameCaption)
                 Exit Sub
             End If
             FileName = WorkingDir & InputFileName & ".JOB.xml"
@@ -1684,7 +1684,7 @@ SkipItemDelete:
                 S = "Job " & InputFileName & " already exists." & NL2
                 S = S & "If you want to use the name again," & NL
                 S = S & "first delete the job."
-                Ret = MsgBoxDQ(S, 0, InputFileNameCaption)
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, InputFileNameCaption)
             End If
         Catch ex As Exception
             Dim message As String = ex.Message

@@ -124,7 +124,7 @@ Partial Friend Class frmStructure
 			If FEDFAA1.NAC = 0 Then
 				FEDFAA1.S = "There are no aircraft in" & FEDFAA1.NL
 				FEDFAA1.S = FEDFAA1.S & "job " & FEDFAA1.JobName & " section " & FEDFAA1.SectName & "."
-				FEDFAA1.Ret = FEDFAA1.MsgBoxDQ(FEDFAA1.S, 0, "Structure Life")
+				FEDFAA1.Ret = FEDFAA1.MsgBoxDQ(FEDFAA1.S, MsgBoxStyle.OkOnly, "Structure Life")
 				Exit Sub
 			End If
 			
@@ -211,7 +211,7 @@ Partial Friend Class frmStructure
 				S = S & "only for building new structures." & NL2
 				S = S & "Use Copy Section in the Startup" & NL
 				S = S & "window to create a new structure."
-				Ret = MsgBoxDQ(S, 0, "Structure in Job Samples")
+				Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Structure in Job Samples")
 				Exit Sub
 			End If
 			

@@ -121,7 +121,7 @@ Partial Friend Class frmStructure
                     S = S & "Use Copy Section in the Startup" & NL
                     S = S & "window to create a new structure" & NL
                     S += "for design."
-                    Ret = MsgBoxDQ(S, 0, "Structure in Job Samples")
+                    Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Structure in Job Samples")
                     Return
                 End If
 
@@ -147,7 +147,7 @@ Partial Friend Class frmStructure
                     S = S & "is, or has been, running." & NL2
                     S = S & "Design solutions can only be made" & NL
                     S += "by the first instance."
-                    Ret = MsgBoxDQ(S, 0, "Not First Instance")
+                    Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Not First Instance")
                     Return
                 End If
                 ' The arrays are sized before the NAC = 0 check. With no aircraft each array still
@@ -157,7 +157,7 @@ Partial Friend Class frmStructure
                 If NAC = 0 Then
                     S = "There are no airplane in" & NL
                     S = S & "job " & JobName & " section " & SectName & "."
-                    Ret = MsgBoxDQ(S, 0, "Designing Structure")
+                    Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Designing Structure")
                     Return
                 End If
 
@@ -345,7 +345,7 @@ Partial Friend Class frmStructure
                 Else
                     ' An unsupported design type stops the timer here. Control still falls through
                     ' to L10 so the buttons are re-enabled.
-                    Ret = MsgBoxDQ("The structure is not valid for design.", 0, "Designing a Structure")
+                    Ret = MsgBoxDQ("The structure is not valid for design.", MsgBoxStyle.OkOnly, "Designing a Structure")
                     DesigningStr = False
                     tmrElapsedSet(False)
                 End If
@@ -414,7 +414,7 @@ L10:            ILayer = 0
                 S = "Division by zero." & NL
                 S = S & "Please make a note of all section" & NL
                 S += "data and report the error."
-                Ret = MsgBoxDQ(S, 0, "Math Error")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Math Error")
             End If
 
         Catch ex As System.OverflowException
@@ -423,7 +423,7 @@ L10:            ILayer = 0
                 S = S & "with nonnumeric argument(s)." & NL
                 S = S & "Please make a note of all section" & NL
                 S += "data and report the error."
-                Ret = MsgBoxDQ(S, 0, "Math Error")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Math Error")
             End If
 
         Catch ex As Exception

@@ -411,7 +411,7 @@ Partial Friend Class frmStructure
 			Beeped = True
 			StartingtmrElapsed = False
 			Application.DoEvents() 'make sure Beeped is set
-			Ret=MsgBoxDQ(S, 0, SS) 'if FrmStruc.tmrElapsed is not disabled, then Ret
+			Ret=MsgBoxDQ(S, MsgBoxStyle.OkOnly, SS) 'if FrmStruc.tmrElapsed is not disabled, then Ret
             ' Cleared only after MsgBoxDQ returns; an exception before this leaves DesigningStr
             ' unchanged.
             DesigningStr = False

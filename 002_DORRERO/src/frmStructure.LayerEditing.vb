@@ -102,7 +102,7 @@ Partial Friend Class frmStructure
                If Not StandardStr And Not (UndefinedLayer Or AC_Note320 Or AC_Note328) Then
                   'nothing to show if structure is standard
                Else
-                  Ret = MsgBoxDQ(S, 0, SS)
+                  Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, SS)
                End If
                Exit Try
             End If 'y in box
@@ -170,7 +170,7 @@ Partial Friend Class frmStructure
                      S = "Pavement life cannot be outside" & NL
                      S = S & " the range " & VB6.Format(1, "0") & " to " & VB6.Format(50, "#,##0") & " years."
                      S = S & NL2 & "Life has been set to " & VB6.Format(20, "0") & " years."
-                     Ret = MsgBoxDQ(S, 0, "Changing Pavement Life")
+                     Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Changing Pavement Life")
                   End If
                   UpdateCurrentSectData()
                   DrawStructure()
@@ -199,7 +199,7 @@ Partial Friend Class frmStructure
                      S = "SCI for the existing pavement must" & NL
                      S = S & "be in the range " & VB6.Format(Temp1, "0") & " to " & VB6.Format(Temp2, "#,##0") & "."
                      S = S & NL2 & "SCI has been set to " & VB6.Format(DefaultSCIB(LCode(1)), "0") & "."
-                     Ret = MsgBoxDQ(S, 0, "Changing Existing SCI")
+                     Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Changing Existing SCI")
                   End If
 
 
@@ -236,7 +236,7 @@ Partial Friend Class frmStructure
                         S = S & "must be in the range "
                         S = S & VB6.Format(Temp1, "0") & " to " & VB6.Format(Temp2, "#,##0") & " %."
                         S = S & NL2 & "Percent CDFU has been set to " & VB6.Format(DefaultLifeExistPCC(LCode(1)), "0") & " %."
-                        Ret = MsgBoxDQ(S, 0, "Changing Percent CDFU")
+                        Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Changing Percent CDFU")
                      End If
                   End If
                Else
@@ -245,7 +245,7 @@ Partial Friend Class frmStructure
                   S = S & "than 100 and the existing pavement" & NL
                   S = S & "is classified as cracked." & NL2
                   S = S & "%CDFU is fixed at 100 for SCI < 100."
-                  Ret = MsgBoxDQ(S, 0, "Changing Percent CDFU")
+                  Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Changing Percent CDFU")
                   LifeExistPCC = 100
                End If
 
@@ -386,7 +386,7 @@ Partial Friend Class frmStructure
                S = "The modulus of " & SS & " layers is fixed at " & NL
                S = S & VB6.Format(DefaultModulus(OldLayerCode) * UnitsOut.psiMPa, UnitsOut.psiMPaFormat)
                S = S & " " & UnitsOut.psiMPaName & " and cannot be changed."
-               Ret = MsgBoxDQ(S, 0, SS & " Layer Modulus")
+               Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, SS & " Layer Modulus")
             ElseIf (SS = "Ag Crushed") Or (SS = "Ag Uncrushed") Then
                S = "The modulus value of an aggregate layer is" & NL
                S = S & "set automatically and cannot be adjusted." & NL2
@@ -395,7 +395,7 @@ Partial Friend Class frmStructure
                S = S & "automatically subdivided into thinner layers" & NL2
                S = S & "The displayed modulus value is the average" & NL
                S = S & "of the sublayer modulus values."
-               Ret = MsgBoxDQ(S, 0, SS & " Layer Modulus")
+               Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, SS & " Layer Modulus")
             ElseIf (RCon(ILayer) > 0) Then
                DisplayOnly = False
                S = "The modulus of PCC layers is fixed at "
@@ -413,7 +413,7 @@ Partial Friend Class frmStructure
                S = "The modulus of " & LayerTypeEx(OldLayerCode) & " layers" & NL
                S = S & "is fixed at " & VB6.Format(DefaultModulus(OldLayerCode) * UnitsOut.psiMPa, UnitsOut.psiMPaFormat)
                S = S & " " & UnitsOut.psiMPaName & " and cannot be changed."
-               Ret = MsgBoxDQ(S, 0, SS & " Layer Modulus")
+               Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, SS & " Layer Modulus")
             Else
                DisplayOnly = False
                S = SS & " layer modulus values can be set in the range "
@@ -443,7 +443,7 @@ Partial Friend Class frmStructure
                            S = S & "The default value of "
                            S = S & VB6.Format(DefaultModulus(OldLayerCode) * UnitsOut.psiMPa, UnitsOut.psiMPaFormat)
                            S = S & " " & UnitsOut.psiMPaName & " will be selected."
-                           Ret = MsgBoxDQ(S, 0, "Incorrect Data Entry")
+                           Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Incorrect Data Entry")
                            Modulus(ILayer) = DefaultModulus(OldLayerCode)
                         End If
                      Else
@@ -455,7 +455,7 @@ Partial Friend Class frmStructure
                            S = S & "The default value of "
                            S = S & VB6.Format(DefaultRCON * UnitsOut.psiMPa, UnitsOut.psiMPaFormat)
                            S = S & " " & UnitsOut.psiMPaName & " will be selected."
-                           Ret = MsgBoxDQ(S, 0, "Incorrect Data Entry")
+                           Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Incorrect Data Entry")
                            SVS = DefaultRCON
                         End If
                         RCon(ILayer) = SVS
@@ -470,7 +470,7 @@ Partial Friend Class frmStructure
                         S = S & "The default value of "
                         S = S & VB6.Format(DefaultModulus(OldLayerCode) * UnitsOut.psiMPa, UnitsOut.psiMPaFormat)
                         S = S & " " & UnitsOut.psiMPaName & " will be selected."
-                        Ret = MsgBoxDQ(S, 0, "Incorrect Data Entry")
+                        Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Incorrect Data Entry")
                         Modulus(ILayer) = DefaultModulus(OldLayerCode)
                      End If
                   End If

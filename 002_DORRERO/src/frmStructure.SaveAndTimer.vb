@@ -55,7 +55,7 @@ Partial Friend Class frmStructure
                 If JobName = "Samples" And YNC = vbYes Then
                     S = "Job Samples is part of the system." + NL
                     S = S + "Changes cannot be saved." + NL2
-                    Ret = MsgBoxDQ(S, 0, "Saving Structure Data")
+                    Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Saving Structure Data")
                     YNC = vbNo
                 End If
                 If YNC = vbYes Then

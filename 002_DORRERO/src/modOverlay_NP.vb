@@ -375,7 +375,7 @@ SkipThisAC:
             julModulus(2) = n * (0.02 + (0.0064 * SCI_Mid) + ((0.00584 * SCI_Mid) ^ 2))
 
             If bErr Then
-                Ret = MsgBoxDQ("AggErr in LeafLifeTotal_NP 2", 0, "AggErr")
+                Ret = MsgBoxDQ("AggErr in LeafLifeTotal_NP 2", MsgBoxStyle.OkOnly, "AggErr")
                 DesigningStr = False : julModulus(2) = Ecum2
                 Exit Function
             End If
@@ -458,7 +458,7 @@ SkipThisAC:
                     If CDF.BatchMode = False Then
                         S = "CurMidSCI < 0, check input data." & NL
                         S = S & "Terminating the computation."
-                        Ret = MsgBoxDQ(S, 0, "Error in LeafLifeTotal")
+                        Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Error in LeafLifeTotal")
                     End If
                     DesigningStr = False
                     Exit Function
@@ -469,7 +469,7 @@ SkipThisAC:
 
                 julModulus(2) = n * (0.02 + (0.0064 * SCI_Mid) + ((0.00584 * SCI_Mid) ^ 2))
                 If bErr Then
-                    Ret = MsgBoxDQ("AggErr in LeafLifeTotal 3", 0, "AggErr")
+                    Ret = MsgBoxDQ("AggErr in LeafLifeTotal 3", MsgBoxStyle.OkOnly, "AggErr")
                     DesigningStr = False : julModulus(2) = Ecum2
                     Exit Function
                 End If
@@ -1099,7 +1099,7 @@ OutFiles:
                 S = S & "layer being too thin. The design" & NL
                 S = S & "will be ended." & NL2
                 S = S & "Please check the structure."
-                Ret = MsgBoxDQ(S, 0, "File Error")
+                Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "File Error")
             End If
             ' Row NAC + 1 of CDFdata holds the position-by-position total over all aircraft.
             For i = 1 To NAC
@@ -1320,7 +1320,7 @@ OutFiles:
                             If Overflow = True Or CDFMAX = CDFF Then
                                 S = "PCC stresses are too low" & NL
                                 S = S & "to accurately compute life."
-                                If CDF.BatchMode = False Then Ret = MsgBoxDQ(S, 0, "Computing Life")
+                                If CDF.BatchMode = False Then Ret = MsgBoxDQ(S, MsgBoxStyle.OkOnly, "Computing Life")
                                 Exit Do
                             End If
 
