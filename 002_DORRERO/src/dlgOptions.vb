@@ -301,10 +301,10 @@ Public Class dlgOptions
         ' and the startup form in step. rbEnglish_CheckedChanged only relabels.
         If rbMetric.Checked = True Then
             EnglishUnits = False
-            My.Forms.frmStartup.chkUnits(EnglishUnits)
+            My.Forms.frmStartup.SetEnglishUnits(EnglishUnits)
         Else
             EnglishUnits = True
-            My.Forms.frmStartup.chkUnits(EnglishUnits)
+            My.Forms.frmStartup.SetEnglishUnits(EnglishUnits)
         End If
     End Sub
 

@@ -94,9 +94,9 @@ Partial Friend Class frmStartup
     End Sub
 
     '*************************************************************************************************
-    Public Sub chkUnits(ByVal checkB As Boolean)
+    Public Sub SetEnglishUnits(ByVal English As Boolean)
         ' The box means metric, so passing True unchecks it.
-        chkUnitsConversion.Checked = Not checkB
+        chkUnitsConversion.Checked = Not English
     End Sub
 
     '*************************************************************************************************
