@@ -290,7 +290,7 @@ Partial Friend Class frmStartup
     End Sub
 
 
-#Region "frmStartup 1st Part"
+#Region "frmStartup Form Events"
     '*************************************************************************************************
     Private Sub frmStartup_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
 
@@ -424,7 +424,7 @@ Partial Friend Class frmStartup
             message &= System.Environment.NewLine & System.Environment.NewLine
             MsgBox(message)
         End Try
-    End Sub 'frmStartup 1st Part
+    End Sub
 #End Region
 
 #Region "frmStartup Mouse Handlers"
@@ -976,7 +976,7 @@ Skip2:
 #End Region
 
 
-#Region "2nd Part of Startup"
+#Region "frmStartup Lists and Buttons"
     '*************************************************************************************************
     Private Sub lstSects_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstSects.KeyDown
         If e.KeyValue = Keys.Delete Then 'Delete key
