@@ -8,7 +8,6 @@ Partial Friend Class frmStructure
     Private Sub picStructure_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picStructure.MouseDown
       Dim IsControlPt, DisplayOnly As Boolean
       Dim OldLayerCode As Short
-      Dim LeftButton As Long = Windows.Forms.MouseButtons.Left
       Dim AltPress As Long = &H200000
       Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000 'SHIFT key
       Dim Alt As Short = &H10 'ALT key
@@ -26,7 +25,7 @@ Partial Friend Class frmStructure
          IsControlPt = False
 
          ' A double click is ignored unless the press before it was also the left button.
-         If ((MouseButt <> LeftButton) And (e.Clicks = 2)) Then
+         If ((MouseButt <> MouseButtons.Left) And (e.Clicks = 2)) Then
             Exit Try 'for double click
          End If
          ' Recorded before the right-button and other-button exits so that the next double-click
